@@ -1,5 +1,9 @@
 Module Hilfsfunktionen
 
+    ''' <summary>
+    ''' Die Access-Instanz, in die das Add-In geladen ist. Connect.OnConnection setzt sie.
+    ''' </summary>
+    Public appAcc As Microsoft.Office.Interop.Access.Application
 
     Private _myOptionen As Optionen
     ''' <summary>

@@ -69,8 +69,7 @@ Public Class Optionen
 
         Dim gID As New Guid("00000602-0000-0010-8000-00AA006D2EA4")
         Dim cat As ADOX.Catalog
-        ' The catalog is created late-bound from its class id and cast to ADOX.Catalog.
-        cat = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(gID)), ADOX.Catalog)
+        cat = New ADOX.Catalog
 
         Dim file As String = Pfad & Datei
         ' Engine Type=5 makes Jet create the file in Jet 4 format.

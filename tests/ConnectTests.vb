@@ -1,0 +1,71 @@
+Imports System.Xml.Linq
+Imports Microsoft.Office.Interop
+
+Public Class ConnectTests
+    <Fact>
+    Public Sub Start_ZeigtRibbonMitWeiterenToolsUndLegtEinstellungenAn()
+        Dim app = AccessStarten(NeueDatenbank())
+        Dim xml = XDocument.Parse(AddIn(app).GetCustomUI("Microsoft.Access.Database"))
+        Dim ids = xml.Descendants().Where(Function(x) x.Name.LocalName = "button").Select(Function(x) CStr(x.Attribute("id"))).ToList()
+        Assert.Equal({"btnRebuildDatabase", "btnFixControlNames", "btnAnleitung", "grpWeitereTools_dlB", "btnHistorie", "btnAbout"}, ids)
+        Dim einstellungen = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Team-Braritor.de", "Team-Braritor-Tools", "Team-Braritor-Tools.mdb")
+        Assert.True(IO.File.Exists(einstellungen))
+    End Sub
+
+    <Fact>
+    Public Sub About_OeffnetUndOkSchliesst()
+        Dim app = AccessStarten()
+        Dim gesehen = Bedienen(Sub() AddIn(app).showForm(Knopf("btnAbout")),
+                               Schritt("frmAbout", Sub(f) Klick(f, "cmdOK")))
+        Assert.Equal({"About"}, gesehen)
+    End Sub
+
+    <Fact>
+    Public Sub OhneDatenbank_MeldetUndOeffnetNichts()
+        Dim app = AccessStarten()
+        Dim gesehen = Bedienen(Sub() AddIn(app).showForm(Knopf("btnFixControlNames")),
+                               Antwort("Bitte öffnen Sie zuerst eine Datenbank."))
+        Assert.Single(gesehen)
+    End Sub
+
+    <Fact>
+    Public Sub RibbonAusEinstellungen_EinButtonJeZeile()
+        Dim app = AccessStarten()
+        Dim da = Team_Braritor_Tools.Hilfsfunktionen.myOptionen.DatenKonfiguration()
+        Activator.CreateInstance(da.GetType().Assembly.GetType("System.Data.OleDb.OleDbCommandBuilder"), da)
+        Dim ds As New System.Data.DataSet
+        da.Fill(ds, "K")
+        ds.Tables("K").Rows.Add(Nothing, "Mein Tool", "/tools/", "Abc.accdb", "Start", "", "Tipp", "")
+        da.Update(ds.Tables("K"))
+        Try
+            Dim xml = XDocument.Parse(AddIn(app).GetCustomUI("Microsoft.Access.Database"))
+            Dim knopf = xml.Descendants().Single(Function(x) CStr(x.Attribute("onAction")) = "showAddIn")
+            Assert.Matches("^btnMeinTool\d+$", CStr(knopf.Attribute("id")))
+            Assert.Equal({"large", "Mein Tool", "Tipp", "ChangeToTentativeAcceptInvitation", "/tools/Abc.Start"},
+                         {"size", "label", "screentip", "imageMso", "tag"}.Select(Function(a) CStr(knopf.Attribute(a))))
+        Finally
+            Dim neu As New System.Data.DataSet
+            da.Fill(neu, "K")
+            For Each r As System.Data.DataRow In neu.Tables("K").Rows
+                r.Delete()
+            Next
+            da.Update(neu.Tables("K"))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnleitungUndHistorie_OeffnenMitIhrenTexten()
+        Dim app = AccessStarten()
+        Dim texte As New List(Of String)
+        Bedienen(Sub() AddIn(app).showForm(Knopf("btnAnleitung")), Schritt("frmAnleitung", Sub(f) Klick(f, "cmdOK")))
+        Bedienen(Sub() AddIn(app).showForm(Knopf("btnHistorie")),
+                 Schritt("frmHistory", Sub(f)
+                                           For Each n In {"txtTeamBraritorTools", "txtRebuildDatase", "txtFixControlNames", "txtWeitereAddns"}
+                                               texte.Add(Feld(Of TextBox)(f, n).Text)
+                                           Next
+                                           f.Close()
+                                       End Sub))
+        Assert.Equal(4, texte.Count)
+        Assert.All(texte, Sub(t) Assert.StartsWith("Version", t))
+    End Sub
+End Class
