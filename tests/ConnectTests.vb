@@ -8,8 +8,7 @@ Public Class ConnectTests
         Dim xml = XDocument.Parse(AddIn(app).GetCustomUI("Microsoft.Access.Database"))
         Dim ids = xml.Descendants().Where(Function(x) x.Name.LocalName = "button").Select(Function(x) CStr(x.Attribute("id"))).ToList()
         Assert.Equal({"btnRebuildDatabase", "btnFixControlNames", "btnAnleitung", "grpWeitereTools_dlB", "btnHistorie", "btnAbout"}, ids)
-        Dim einstellungen = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Team-Braritor.de", "Team-Braritor-Tools", "Team-Braritor-Tools.mdb")
-        Assert.True(IO.File.Exists(einstellungen))
+        Assert.True(IO.File.Exists(Einstellungen))
     End Sub
 
     <Fact>
@@ -37,20 +36,11 @@ Public Class ConnectTests
         da.Fill(ds, "K")
         ds.Tables("K").Rows.Add(Nothing, "Mein Tool", "/tools/", "Abc.accdb", "Start", "", "Tipp", "")
         da.Update(ds.Tables("K"))
-        Try
-            Dim xml = XDocument.Parse(AddIn(app).GetCustomUI("Microsoft.Access.Database"))
-            Dim knopf = xml.Descendants().Single(Function(x) CStr(x.Attribute("onAction")) = "showAddIn")
-            Assert.Matches("^btnMeinTool\d+$", CStr(knopf.Attribute("id")))
-            Assert.Equal({"large", "Mein Tool", "Tipp", "ChangeToTentativeAcceptInvitation", "/tools/Abc.Start"},
-                         {"size", "label", "screentip", "imageMso", "tag"}.Select(Function(a) CStr(knopf.Attribute(a))))
-        Finally
-            Dim neu As New System.Data.DataSet
-            da.Fill(neu, "K")
-            For Each r As System.Data.DataRow In neu.Tables("K").Rows
-                r.Delete()
-            Next
-            da.Update(neu.Tables("K"))
-        End Try
+        Dim xml = XDocument.Parse(AddIn(app).GetCustomUI("Microsoft.Access.Database"))
+        Dim knopf = xml.Descendants().Single(Function(x) CStr(x.Attribute("onAction")) = "showAddIn")
+        Assert.Equal("btnMeinTool1", CStr(knopf.Attribute("id")))
+        Assert.Equal({"large", "Mein Tool", "Tipp", "ChangeToTentativeAcceptInvitation", "/tools/Abc.Start"},
+                     {"size", "label", "screentip", "imageMso", "tag"}.Select(Function(a) CStr(knopf.Attribute(a))))
     End Sub
 
     <Fact>

@@ -7,6 +7,7 @@ Imports Microsoft.Office.Interop
 ''' <summary>Startet Access (den Stand-in) mit einer Datenbank und dem Add-In, wie der Host es tut, und beantwortet Dialoge.</summary>
 Public Module Hilfe
     Public ReadOnly Ordner As String = Path.GetDirectoryName(GetType(Hilfe).Assembly.Location)
+    Public ReadOnly Einstellungen As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Team-Braritor.de", "Team-Braritor-Tools", "Team-Braritor-Tools.mdb")
 
     ''' <summary>Eine neue Datenbankdatei in einem eigenen Ordner, aus Beispiel.accdb oder dem gegebenen XML.</summary>
     Public Function NeueDatenbank(Optional ByVal xml As String = Nothing, Optional ByVal name As String = "Test.accdb") As String
@@ -19,6 +20,10 @@ Public Module Hilfe
 
     ''' <summary>Access mit der Datenbank (oder ohne) und dem geladenen, verbundenen Add-In.</summary>
     Public Function AccessStarten(Optional ByVal datenbank As String = Nothing) As Access.Application
+        ' Jeder Test beginnt mit einer neuen Einstellungsdatenbank.
+        Dim hilfsfunktionen = GetType(Team_Braritor_Tools.Connect).Assembly.GetType("Team_Braritor_Tools.Hilfsfunktionen")
+        hilfsfunktionen.GetField("_myOptionen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+        File.Delete(Einstellungen)
         Dim app As New Access.Application
         If datenbank IsNot Nothing Then app.OpenCurrentDatabase(datenbank)
         app.COMAddIns.Laden(Ordner, app)
@@ -59,24 +64,35 @@ Public Module Hilfe
                         Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible AndAlso x.IsHandleCreated)
                         If f Is Nothing Then Return
                         Dim s = offen.Peek()
-                        If Not (f.GetType().Name = s.Item1 OrElse Meldung(f).Contains(s.Item1)) Then Return
+                        If Not (f.GetType().Name = s.Item1 OrElse f.Text = s.Item1 OrElse Meldung(f).Contains(s.Item1)) Then Return
                         offen.Dequeue()
                         gesehen.Add(Meldung(f))
-                        s.Item2.Invoke(f)
+                        ' Erst nach dem Tick ausführen: ein Timer feuert unter Mono nicht, solange sein Tick läuft.
+                        f.BeginInvoke(Sub()
+                                          Try
+                                              s.Item2.Invoke(f)
+                                          Catch ex As Exception
+                                              fehler = ex
+                                              offen.Clear()
+                                              f.Close()
+                                          End Try
+                                      End Sub)
                     End Sub
                 uhr.Start()
                 Try
                     aktion()
                 Catch ex As Exception
-                    fehler = ex
+                    If fehler Is Nothing Then fehler = ex
                 Finally
                     uhr.Stop()
                 End Try
             End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
-        If Not t.Join(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("Dialog blieb offen; gesehen: " & String.Join(" | ", gesehen))
-        If fehler IsNot Nothing Then Throw New Exception("Fehler in der Aktion", fehler)
+        If Not t.Join(TimeSpan.FromSeconds(60)) Then
+            Throw New TimeoutException("Dialog blieb offen: " & String.Join(" | ", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.Text & ": " & Meldung(x))) & "; gesehen: " & String.Join(" | ", gesehen))
+        End If
+        If fehler IsNot Nothing Then Throw New Exception("Fehler: " & fehler.Message, fehler)
         If offen.Count > 0 Then Throw New Exception("Nicht erschienen: " & offen.Peek().Item1 & "; gesehen: " & String.Join(" | ", gesehen))
         Return gesehen
     End Function
@@ -94,7 +110,11 @@ Public Module Hilfe
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Klickt den Button, nachdem die Registerseite gewählt ist, auf der er steht.</summary>
     Public Sub Klick(ByVal f As Form, ByVal name As String)
-        Feld(Of Button)(f, name).PerformClick()
+        Dim b = Feld(Of Button)(f, name)
+        Dim seite = TryCast(b.Parent, TabPage)
+        If seite IsNot Nothing Then CType(seite.Parent, TabControl).SelectedTab = seite
+        b.PerformClick()
     End Sub
 End Module

@@ -143,22 +143,25 @@ Namespace Microsoft.Office.Interop.Access
         End Property
     End Class
 
-    ''' <summary>Die geöffneten Formulare oder Berichte, nach Index oder Name.</summary>
-    Public Class OffeneObjekte(Of T As EntwurfObjekt)
+    ''' <summary>Eine Auflistung von Access, nach Index oder Name.</summary>
+    Public Class Sammlung(Of T As Class)
         Implements IEnumerable
         Private ReadOnly _liste As List(Of T)
-        Friend Sub New(ByVal liste As List(Of T))
-            _liste = liste
+        Private ReadOnly _name As Func(Of T, String)
+        Private ReadOnly _basis As Integer
+
+        Friend Sub New(ByVal liste As List(Of T), ByVal name As Func(Of T, String), Optional ByVal basis As Integer = 0)
+            _liste = liste : _name = name : _basis = basis
         End Sub
 
         Default Public ReadOnly Property Item(ByVal index As Object) As T
             Get
                 If TypeOf index Is String Then
-                    Dim o = _liste.FirstOrDefault(Function(x) String.Equals(x.Name, CStr(index), StringComparison.OrdinalIgnoreCase))
-                    If o Is Nothing Then Throw New COMException("'" & CStr(index) & "' ist nicht geöffnet.", &H800A09B6)
-                    Return o
+                    Dim x = _liste.FirstOrDefault(Function(e) String.Equals(_name(e), CStr(index), StringComparison.OrdinalIgnoreCase))
+                    If x Is Nothing Then Throw New COMException("'" & CStr(index) & "' ist nicht vorhanden.", &H800A09B6)
+                    Return x
                 End If
-                Return _liste(CInt(index))
+                Return _liste(CInt(index) - _basis)
             End Get
         End Property
 
@@ -171,6 +174,14 @@ Namespace Microsoft.Office.Interop.Access
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return _liste.GetEnumerator()
         End Function
+    End Class
+
+    ''' <summary>Die geöffneten Formulare oder Berichte.</summary>
+    Public Class OffeneObjekte(Of T As EntwurfObjekt)
+        Inherits Sammlung(Of T)
+        Friend Sub New(ByVal liste As List(Of T))
+            MyBase.New(liste, Function(x) x.Name)
+        End Sub
     End Class
 
     Public Class Reference

@@ -222,7 +222,7 @@ Namespace Microsoft.Office.Interop.Access
                 Return B.Eigenschaft("Name")
             End Get
             Set(ByVal value As String)
-                For Each c In _objekt.Controls
+                For Each c As Control In _objekt.Controls
                     If c.B IsNot B AndAlso String.Equals(c.Name, value, StringComparison.OrdinalIgnoreCase) Then
                         Throw New System.Runtime.InteropServices.COMException("Der Name '" & value & "' ist bereits vergeben.", &H800A0838)
                     End If
@@ -301,32 +301,9 @@ Namespace Microsoft.Office.Interop.Access
     End Class
 
     Public Class Controls
-        Implements IEnumerable
-        Private ReadOnly _liste As List(Of Control)
-
+        Inherits Sammlung(Of Control)
         Friend Sub New(ByVal liste As List(Of Control))
-            _liste = liste
+            MyBase.New(liste, Function(c) c.Name)
         End Sub
-
-        Default Public ReadOnly Property Item(ByVal index As Object) As Control
-            Get
-                If TypeOf index Is String Then
-                    Dim c = _liste.FirstOrDefault(Function(x) String.Equals(x.Name, CStr(index), StringComparison.OrdinalIgnoreCase))
-                    If c Is Nothing Then Throw New System.Runtime.InteropServices.COMException("Das Steuerelement '" & CStr(index) & "' ist nicht vorhanden.", &H800A09A3)
-                    Return c
-                End If
-                Return _liste(CInt(index))
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _liste.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _liste.GetEnumerator()
-        End Function
     End Class
 End Namespace

@@ -31,26 +31,10 @@ Namespace Microsoft.Vbe.Interop
     End Class
 
     Public Class VBProjects
-        Implements IEnumerable
-        Private ReadOnly _liste As New List(Of VBProject)
-
+        Inherits Sammlung(Of VBProject)
         Friend Sub New(ByVal dat As Datei)
-            If dat IsNot Nothing Then _liste.Add(New VBProject(dat))
+            MyBase.New(If(dat Is Nothing, New List(Of VBProject), New List(Of VBProject) From {New VBProject(dat)}), Function(p) p.FileName, 1)
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _liste.Count
-            End Get
-        End Property
-
-        Public Function Item(ByVal index As Object) As VBProject
-            Return _liste(CInt(index) - 1)
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _liste.GetEnumerator()
-        End Function
     End Class
 
     Public Class VBProject
@@ -83,30 +67,10 @@ Namespace Microsoft.Vbe.Interop
     End Class
 
     Public Class VBComponents
-        Implements IEnumerable
-        Private ReadOnly _liste As List(Of VBComponent)
+        Inherits Sammlung(Of VBComponent)
         Friend Sub New(ByVal liste As List(Of VBComponent))
-            _liste = liste
+            MyBase.New(liste, Function(c) c.Name, 1)
         End Sub
-
-        Public Function Item(ByVal index As Object) As VBComponent
-            If TypeOf index Is String Then
-                Dim c = _liste.FirstOrDefault(Function(x) String.Equals(x.Name, CStr(index), StringComparison.OrdinalIgnoreCase))
-                If c Is Nothing Then Throw New IndexOutOfRangeException("Das Modul '" & CStr(index) & "' ist nicht vorhanden.")
-                Return c
-            End If
-            Return _liste(CInt(index) - 1)
-        End Function
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _liste.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _liste.GetEnumerator()
-        End Function
     End Class
 
     Public Class VBComponent
