@@ -86,6 +86,78 @@ Public Class FixControlNamesTests
         Assert.Equal("SELECT * FROM tblKunden WHERE KundeName = [Forms]![frmKunden]![txtKundename];", Objekt(db, "Query", "qryKunden"))
     End Sub
 
+    ''' <summary>Die Zeile der Konvention aus tbl_Namenskonventionen, über die Optionen des Add-Ins gelesen.</summary>
+    Private Shared Function Konvention(ByVal name As String) As System.Data.DataRowCollection
+        Return Team_Braritor_Tools.Hilfsfunktionen.myOptionen.Namenskonvention(name).Tables(0).Rows
+    End Function
+
+    <Fact>
+    Public Sub Namenskonventionen_WaehlenSpeichernAnlegenLoeschenStandard()
+        Dim db = NeueDatenbank()
+        Dim app = AccessStarten(db)
+        Dim liste As New List(Of String)
+        Dim gesehen = ImDialog(app, Sub(f)
+                                        Dim cbo = Feld(Of ComboBox)(f, "cboNamensKonvention")
+                                        For i = 0 To cbo.Items.Count - 1
+                                            liste.Add(cbo.GetItemText(cbo.Items(i)))
+                                        Next
+                                        liste.Add(cbo.Text & "=" & Feld(Of TextBox)(f, "txtTextfeld").Text & "/" & Feld(Of CheckBox)(f, "chkStandard").Checked)
+                                        cbo.SelectedIndex = liste.IndexOf("deutsch")
+                                        liste.Add(cbo.Text & "=" & Feld(Of TextBox)(f, "txtTextfeld").Text & "/" & Feld(Of CheckBox)(f, "chkStandard").Checked)
+                                        Feld(Of TextBox)(f, "txtTextfeld").Text = "tx"
+                                        Klick(f, "cmdKonventionSpeichern")
+                                        Klick(f, "cmdKonventionStandard")
+                                        liste.Add("Standard " & Feld(Of CheckBox)(f, "chkStandard").Checked)
+                                        Klick(f, "cmdKonventionHinzufuegen")
+                                        Klick(f, "cmdKonventionHinzufuegen")
+                                        cbo.SelectedIndex = liste.IndexOf("Reddick VBA")
+                                        Klick(f, "cmdKonventionLoeschen")
+                                        cbo.Text = "deutsch"
+                                        Klick(f, "cmdKonventionLoeschen")
+                                    End Sub,
+                               Eingabe("Team-Braritor-Tools", "Meine"), Antwort("Sie können jetzt die Einträge bearbeiten."),
+                               Eingabe("Team-Braritor-Tools", "Meine"), Antwort("bereits vorhanden"),
+                               Antwort("'Reddick VBA'", DialogResult.Yes), Antwort("Die Namenskonvetion wurde gelöscht."),
+                               Antwort("'deutsch'", DialogResult.Yes), Antwort("als" & vbCrLf & "'Standard' definiert"))
+        Assert.Equal({"Reddick VBA", "deutsch", "Reddick VBA=txt/True", "deutsch=tf/False", "Standard True"}, liste)
+        Assert.Equal("tx", Konvention("deutsch")(0)("Textfeld"))
+        Assert.Equal("deutsch", Team_Braritor_Tools.Hilfsfunktionen.myOptionen.NamenskonventionStandardwert())
+        Assert.Equal(1, Konvention("Meine").Count)
+        Assert.Equal(0, Konvention("Reddick VBA").Count)
+        Assert.Equal(9, gesehen.Count)
+    End Sub
+
+    <Fact>
+    Public Sub PruefungenVorDemUmbenennen_MeldenUndBenennenNichtsUm()
+        Dim db = NeueDatenbank()
+        Dim app = AccessStarten(db)
+        Dim vorher = IO.File.ReadAllText(db)
+        ImDialog(app, Sub(f) Waehlen(f, 0, Nothing), Antwort("Bitte wählen Sie eine Objektart aus."))
+        ImDialog(app, Sub(f) Waehlen(f, 1, Nothing), Antwort("Bitte wählen Sie ein Objekt aus."))
+        ImDialog(app, Sub(f)
+                          Feld(Of CheckBox)(f, "chkIgnoreDataFieldPraefix").Checked = True
+                          Feld(Of TextBox)(f, "txtDataFieldPraefix").Text = ""
+                          Waehlen(f, 1, "frmKunden")
+                      End Sub, Antwort("Datenfeldpräfixe"))
+        ImDialog(app, Sub(f) Waehlen(f, 1, "frmKunden"), Antwort("Achtung!", DialogResult.No))
+        Assert.Equal(vorher, IO.File.ReadAllText(db))
+
+        Dim mde = NeueDatenbank(vorher.Replace("<Database Password="""" Compiled=""True"">", "<Database Password="""" Compiled=""True""><Property Name=""MDE"" Value=""T"" />"), "Test.mde")
+        ImDialog(AccessStarten(mde), Sub(f) Waehlen(f, 1, "frmKunden"), Antwort("In einer MDE-Datei ist diese Funktion nicht möglich."))
+        Assert.Contains("Name =""Text0""", IO.File.ReadAllText(mde))
+    End Sub
+
+    <Fact>
+    Public Sub Namensbildung_ZaehlerFuerVergebeneNamenUndAlterNameOhneQuelle()
+        Dim db = NeueDatenbank("<Database Password="""" Compiled=""True""><Form Name=""frmA"">Begin Form" & vbLf &
+            "Begin TextBox" & vbLf & "Name =""Text1""" & vbLf & "ControlSource =""Ort""" & vbLf & "End" & vbLf &
+            "Begin TextBox" & vbLf & "Name =""Text2""" & vbLf & "ControlSource =""ort""" & vbLf & "End" & vbLf &
+            "Begin TextBox" & vbLf & "Name =""Text3""" & vbLf & "ControlSource =""ORT""" & vbLf & "Tag =""alt""" & vbLf & "End" & vbLf &
+            "Begin CommandButton" & vbLf & "Name =""Befehl 4""" & vbLf & "End" & vbLf & "End" & vbLf & "</Form></Database>")
+        ImDialog(AccessStarten(db), Sub(f) Waehlen(f, 1, "frmA"), Antwort("Achtung!", DialogResult.Yes))
+        Assert.Equal({"txtOrt/Text1", "txtOrt1/Text2", "txtOrt2/alt", "cmdBefehl4/Befehl 4"}, Namen(db, "frmA"))
+    End Sub
+
     <Fact>
     Public Sub OptionenUmfang_SteuerelementeMitEreignisprozedurBleiben()
         Dim db = NeueDatenbank()

@@ -106,6 +106,15 @@ Public Module Hilfe
         Return Schritt(name, Sub(f) f.DialogResult = ergebnis)
     End Function
 
+    ''' <summary>Beantwortet eine InputBox mit dem Text.</summary>
+    Public Function Eingabe(ByVal name As String, ByVal text As String) As Tuple(Of String, Action(Of Form))
+        Return Schritt(name, Sub(f)
+                                 Dim alle = f.Controls.Cast(Of Control)().ToList()
+                                 alle.OfType(Of TextBox)().First().Text = text
+                                 alle.OfType(Of Button)().First(Function(b) b.Text.Contains("OK")).PerformClick()
+                             End Sub)
+    End Function
+
     Public Function Feld(Of T As Control)(ByVal f As Form, ByVal name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
