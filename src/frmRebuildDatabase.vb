@@ -236,7 +236,7 @@ Public Class frmRebuildDatabase
             ' handed a file that appNew no longer has open.
             appNew.CloseCurrentDatabase()
             GC.Collect()
-            Runtime.InteropServices.Marshal.ReleaseComObject(appNew)
+            If Runtime.InteropServices.Marshal.IsComObject(appNew) Then Runtime.InteropServices.Marshal.ReleaseComObject(appNew)
             If chkCompactNewDB.Checked Then
                 ErgebnisEintragen("- Datenbank wird komprimiert ...", fNewRowBefore:=False, fNewRowAfter:=False)
                 ' Gets the full path of the copy, which is closed by now. A False result stops the
@@ -252,7 +252,7 @@ Public Class frmRebuildDatabase
         Finally
             System.IO.File.Delete(strDBNeuPfad & "CurrObj.txt")
             GC.Collect()
-            Runtime.InteropServices.Marshal.ReleaseComObject(appNew)
+            If Runtime.InteropServices.Marshal.IsComObject(appNew) Then Runtime.InteropServices.Marshal.ReleaseComObject(appNew)
         End Try
 
     End Sub

@@ -9,13 +9,14 @@ Imports Microsoft.Office.Core
 Public Module Host
     <STAThread>
     Public Function Main(ByVal args As String()) As Integer
-        Dim db = args.FirstOrDefault(Function(a) Not a.StartsWith("/"))
-        If args.Any(Function(a) a.Equals("/COMPACT", StringComparison.OrdinalIgnoreCase)) Then
+        Dim istCompact = Function(a As String) a.Equals("/COMPACT", StringComparison.OrdinalIgnoreCase)
+        Dim db = args.FirstOrDefault(Function(a) Not istCompact(a))
+        If args.Any(istCompact) Then
             If db Is Nothing OrElse Not File.Exists(db) Then
                 Console.Error.WriteLine("Die Datenbank '" & db & "' wurde nicht gefunden.")
                 Return 1
             End If
-            XDocument.Load(db).Save(db, SaveOptions.None)
+            XDocument.Load(db).Save(db, SaveOptions.DisableFormatting)
             Return 0
         End If
 
