@@ -20,7 +20,8 @@ Public Module Hilfe
 
     ''' <summary>Access mit der Datenbank (oder ohne) und dem geladenen, verbundenen Add-In.</summary>
     Public Function AccessStarten(Optional ByVal datenbank As String = Nothing) As Access.Application
-        ' Jeder Test beginnt mit einer neuen Einstellungsdatenbank.
+        ' Jeder Test beginnt mit einer neuen Einstellungsdatenbank und ohne gespeicherte Optionen.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\VB and VBA Program Settings\Team-Braritor-Tools\TM RebuildDatabase", False)
         Dim hilfsfunktionen = GetType(Team_Braritor_Tools.Connect).Assembly.GetType("Team_Braritor_Tools.Hilfsfunktionen")
         hilfsfunktionen.GetField("_myOptionen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
         File.Delete(Einstellungen)
