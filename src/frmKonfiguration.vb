@@ -34,8 +34,10 @@ Public Class frmKonfiguration
             buttonColumn.DisplayIndex = 5
             buttonColumn.HeaderText = "..."
             buttonColumn.ToolTipText = "Datei auswählen"
-            buttonColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             dgvKonfiguration.Columns.Add(buttonColumn)
+            ' Set once the column is in the grid: Mono's DataGridView can't size a column by its
+            ' cells before it has them.
+            buttonColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
 
             Dim cbColumn As DataGridViewComboBoxColumn
             cbColumn = New DataGridViewComboBoxColumn()
@@ -78,8 +80,9 @@ Public Class frmKonfiguration
                     .Title = "Add-In auswählen"
 
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        ' Columns 2 and 3 receive the folder and the file name separately.
-                        dgvKonfiguration.Item(2, e.RowIndex).Value = IO.Path.GetDirectoryName(.FileName)
+                        ' Columns 2 and 3 receive the folder, with its trailing separator as RibbonXml.gibTag
+                        ' needs it, and the file name separately.
+                        dgvKonfiguration.Item(2, e.RowIndex).Value = IO.Path.GetDirectoryName(.FileName) & IO.Path.DirectorySeparatorChar
                         dgvKonfiguration.Item(3, e.RowIndex).Value = IO.Path.GetFileName(.FileName)
                     End If
                 End With
@@ -132,8 +135,8 @@ Public Class frmKonfiguration
 
         Try
             ' Disconnecting and reconnecting the COM add-in makes it rebuild its ribbon.
-            appAcc.Application.COMAddIns.Item("Team_Braritor_Tools_Helper.Connect").Connect = False
-            appAcc.Application.COMAddIns.Item("Team_Braritor_Tools_Helper.Connect").Connect = True
+            appAcc.Application.COMAddIns.Item("Team_Braritor_Tools.Connect").Connect = False
+            appAcc.Application.COMAddIns.Item("Team_Braritor_Tools.Connect").Connect = True
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

@@ -35,12 +35,14 @@ Public Class ConnectTests
         Dim ds As New System.Data.DataSet
         da.Fill(ds, "K")
         ds.Tables("K").Rows.Add(Nothing, "Mein Tool", "/tools/", "Abc.accdb", "Start", "", "Tipp", "")
+        ds.Tables("K").Rows.Add(Nothing, " ", "", "", "", "normal", "", "HappyFace")
         da.Update(ds.Tables("K"))
         Dim xml = XDocument.Parse(AddIn(app).GetCustomUI("Microsoft.Access.Database"))
-        Dim knopf = xml.Descendants().Single(Function(x) CStr(x.Attribute("onAction")) = "showAddIn")
-        Assert.Equal("btnMeinTool1", CStr(knopf.Attribute("id")))
-        Assert.Equal({"large", "Mein Tool", "Tipp", "ChangeToTentativeAcceptInvitation", "/tools/Abc.Start"},
-                     {"size", "label", "screentip", "imageMso", "tag"}.Select(Function(a) CStr(knopf.Attribute(a))))
+        Dim knoepfe = xml.Descendants().Where(Function(x) CStr(x.Attribute("onAction")) = "showAddIn").ToList()
+        Assert.Equal({"btnMeinTool1", "btn2"}, knoepfe.Select(Function(k) CStr(k.Attribute("id"))))
+        Dim attribute = {"size", "label", "screentip", "imageMso", "tag"}
+        Assert.Equal({"large", "Mein Tool", "Tipp", "ChangeToTentativeAcceptInvitation", "/tools/Abc.Start"}, attribute.Select(Function(a) CStr(knoepfe(0).Attribute(a))))
+        Assert.Equal({"normal", "???", "???", "HappyFace", "."}, attribute.Select(Function(a) CStr(knoepfe(1).Attribute(a))))
     End Sub
 
     <Fact>

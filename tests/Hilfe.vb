@@ -121,6 +121,11 @@ Public Module Hilfe
     End Function
 
     ''' <summary>Klickt den Button, nachdem die Registerseite gewählt ist, auf der er steht.</summary>
+    ''' <summary>Ein Klick auf einen Button des Ribbon-Fensters, das der Test nicht anzeigt.</summary>
+    Public Sub Druecken(ByVal b As Button)
+        b.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
+    End Sub
+
     Public Sub Klick(ByVal f As Form, ByVal name As String)
         Dim b = Feld(Of Button)(f, name)
         Dim seite = TryCast(b.Parent, TabPage)

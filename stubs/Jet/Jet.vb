@@ -26,7 +26,7 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Open()
             Dim m = Regex.Match(ConnectionString, "Data Source\s*=\s*'?([^';]+)'?", RegexOptions.IgnoreCase)
-            Inner = New SqliteConnection("Data Source=" & IO.Path.GetFullPath(m.Groups(1).Value.Trim()))
+            Inner = New SqliteConnection("Data Source=" & IO.Path.GetFullPath(m.Groups(1).Value.Trim()) & ";Pooling=False")
             Inner.Open()
         End Sub
 
