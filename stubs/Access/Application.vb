@@ -290,7 +290,7 @@ Namespace Microsoft.Office.Interop.Access
         Friend ReadOnly OffeneForms As New List(Of Form)
         Friend ReadOnly OffeneReports As New List(Of Report)
         ''' <summary>Andere offene Objekte (Tabellen, Abfragen, Makros, Module) als "Typ:name".</summary>
-        Public ReadOnly AndereOffene As New HashSet(Of String)
+        Friend ReadOnly AndereOffene As New HashSet(Of String)
         Private ReadOnly _vbe As Microsoft.Vbe.Interop.VBE
         Public ReadOnly Property DoCmd As DoCmd
         Public ReadOnly Property DBEngine As New Dao.DBEngine
