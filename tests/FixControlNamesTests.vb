@@ -1,14 +1,8 @@
 Imports System.Xml.Linq
 
 Public Class FixControlNamesTests
-    ''' <summary>Öffnet den Dialog für die Datenbank, handelt darin und schließt ihn; danach die weiteren Schritte.</summary>
     Private Shared Function ImDialog(ByVal app As Microsoft.Office.Interop.Access.Application, ByVal tun As Action(Of Form), ParamArray danach As Tuple(Of String, Action(Of Form))()) As List(Of String)
-        Dim schritte As New List(Of Tuple(Of String, Action(Of Form))) From {Schritt("frmFixControlNames", Sub(f)
-                                                                                                                   tun(f)
-                                                                                                                   f.Close()
-                                                                                                               End Sub)}
-        schritte.AddRange(danach)
-        Return Bedienen(Sub() AddIn(app).showForm(Knopf("btnFixControlNames")), schritte.ToArray())
+        Return Hilfe.ImDialog(app, "btnFixControlNames", "frmFixControlNames", tun, danach)
     End Function
 
     ''' <summary>Wählt Objektart (1 Formular, 2 Bericht) und Objekt und klickt "Umbenennen".</summary>

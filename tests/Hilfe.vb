@@ -98,6 +98,16 @@ Public Module Hilfe
         Return gesehen
     End Function
 
+    ''' <summary>Klickt den Ribbon-Button, handelt im Dialog und schließt ihn; danach die weiteren Schritte.</summary>
+    Public Function ImDialog(ByVal app As Access.Application, ByVal knopfId As String, ByVal formular As String, ByVal tun As Action(Of Form), ParamArray danach As Tuple(Of String, Action(Of Form))()) As List(Of String)
+        Dim schritte As New List(Of Tuple(Of String, Action(Of Form))) From {Schritt(formular, Sub(f)
+                                                                                                  tun(f)
+                                                                                                  f.Close()
+                                                                                              End Sub)}
+        schritte.AddRange(danach)
+        Return Bedienen(Sub() AddIn(app).showForm(Knopf(knopfId)), schritte.ToArray())
+    End Function
+
     Public Function Schritt(ByVal name As String, ByVal tun As Action(Of Form)) As Tuple(Of String, Action(Of Form))
         Return Tuple.Create(name, tun)
     End Function

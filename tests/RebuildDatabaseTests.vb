@@ -2,16 +2,13 @@ Imports System.IO
 Imports System.Xml.Linq
 
 Public Class RebuildDatabaseTests
-    ''' <summary>Öffnet den Dialog, handelt darin und schließt ihn; danach die weiteren Schritte. Gibt den Ergebnistext zurück.</summary>
+    ''' <summary>Wie Hilfe.ImDialog; gibt den Ergebnistext zurück.</summary>
     Private Shared Function ImDialog(ByVal app As Microsoft.Office.Interop.Access.Application, ByVal tun As Action(Of Form), ParamArray danach As Tuple(Of String, Action(Of Form))()) As String
         Dim ergebnis As String = Nothing
-        Dim schritte As New List(Of Tuple(Of String, Action(Of Form))) From {Schritt("frmRebuildDatabase", Sub(f)
-                                                                                                                   tun(f)
-                                                                                                                   ergebnis = Feld(Of TextBox)(f, "txtErgebnis").Text
-                                                                                                                   f.Close()
-                                                                                                               End Sub)}
-        schritte.AddRange(danach)
-        Bedienen(Sub() AddIn(app).showForm(Knopf("btnRebuildDatabase")), schritte.ToArray())
+        Hilfe.ImDialog(app, "btnRebuildDatabase", "frmRebuildDatabase", Sub(f)
+                                                                           tun(f)
+                                                                           ergebnis = Feld(Of TextBox)(f, "txtErgebnis").Text
+                                                                       End Sub, danach)
         Return ergebnis
     End Function
 

@@ -51,13 +51,17 @@ Namespace Microsoft.Office.Interop.Access
             Return x.Value
         End Function
 
-        Public Sub TextSetzen(ByVal element As String, ByVal name As String, ByVal wert As String)
+        Private Function ObjektOderNeu(ByVal element As String, ByVal name As String) As XElement
             Dim x = Objekt(element, name)
             If x Is Nothing Then
                 x = New XElement(element, New XAttribute("Name", name))
                 Wurzel.Add(x)
             End If
-            x.Value = wert
+            Return x
+        End Function
+
+        Public Sub TextSetzen(ByVal element As String, ByVal name As String, ByVal wert As String)
+            ObjektOderNeu(element, name).Value = wert
             Speichern()
         End Sub
 
@@ -78,12 +82,7 @@ Namespace Microsoft.Office.Interop.Access
         End Function
 
         Public Sub WertSetzen(ByVal element As String, ByVal name As String, ByVal wert As String)
-            Dim x = Objekt(element, name)
-            If x Is Nothing Then
-                x = New XElement(element, New XAttribute("Name", name))
-                Wurzel.Add(x)
-            End If
-            x.SetAttributeValue("Value", wert)
+            ObjektOderNeu(element, name).SetAttributeValue("Value", wert)
             Speichern()
         End Sub
 
