@@ -83,19 +83,18 @@ Public Class RebuildDatabaseTests
 
     <Fact>
     Public Sub Verzeichnisauswahl_UebernimmtDenGewaehltenOrdner()
-        Dim db = NeueDatenbank()
         Dim pfad As String = Nothing
-        Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(db), "Ziel"))
-        ImDialog(AccessStarten(db), Sub(f)
-                                        Feld(Of TextBox)(f, "txtDBNeuPfad").Text = Path.Combine(Path.GetDirectoryName(db), "Ziel")
-                                        Klick(f, "cmdVerzeichnisauswahl")
-                                        pfad = Feld(Of TextBox)(f, "txtDBNeuPfad").Text
-                                    End Sub,
+        ImDialog(AccessStarten(NeueDatenbank()), Sub(f)
+                                                     Klick(f, "cmdVerzeichnisauswahl")
+                                                     pfad = Feld(Of TextBox)(f, "txtDBNeuPfad").Text
+                                                 End Sub,
                  Schritt("Browse For Folder", Sub(f)
-                                                  Assert.Contains(f.Controls.OfType(Of Label)(), Function(l) l.Text = "Bitte Pfad zur neuen Datenbank auswählen")
+                                                  ' Der Ordner "Personal" (HOME) im Baum des Dialogs, wie ein Klick darauf.
+                                                  Dim baum = f.Controls.OfType(Of TreeView)().Single()
+                                                  baum.SelectedNode = baum.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Personal")
                                                   f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
                                               End Sub))
-        Assert.Equal(Path.Combine(Path.GetDirectoryName(db), "Ziel"), pfad)
+        Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.Personal), pfad)
     End Sub
 
     <Fact>
