@@ -16,12 +16,19 @@ Public Class FixControlNamesTests
         Return XDocument.Load(db).Root.Elements(element).Single(Function(x) CStr(x.Attribute("Name")) = name).Value
     End Function
 
-    ''' <summary>Die Namen der Steuerelemente eines gespeicherten Formulars, wie Access sie liest.</summary>
-    Private Shared Function Namen(ByVal db As String, ByVal formular As String) As List(Of String)
+    ''' <summary>Name/Tag der Steuerelemente eines gespeicherten Formulars oder Berichts (rpt...), wie Access sie liest.</summary>
+    Private Shared Function Namen(ByVal db As String, ByVal objekt As String) As List(Of String)
         Dim app As New Microsoft.Office.Interop.Access.Application
         app.OpenCurrentDatabase(db)
-        app.DoCmd.OpenForm(formular, Microsoft.Office.Interop.Access.AcFormView.acDesign)
-        Return app.Forms(formular).Controls.Cast(Of Microsoft.Office.Interop.Access.Control)().Select(Function(c) c.Name & "/" & c.Tag).ToList()
+        Dim entwurf As Microsoft.Office.Interop.Access.EntwurfObjekt
+        If objekt.StartsWith("rpt") Then
+            app.DoCmd.OpenReport(objekt, Microsoft.Office.Interop.Access.AcView.acViewDesign)
+            entwurf = app.Reports(objekt)
+        Else
+            app.DoCmd.OpenForm(objekt, Microsoft.Office.Interop.Access.AcFormView.acDesign)
+            entwurf = app.Forms(objekt)
+        End If
+        Return entwurf.Controls.Cast(Of Microsoft.Office.Interop.Access.Control)().Select(Function(c) c.Name & "/" & c.Tag).ToList()
     End Function
 
     <Fact>
@@ -49,17 +56,10 @@ Public Class FixControlNamesTests
                          Waehlen(f, 2, "rptKunden")
                      End Sub, Antwort("Achtung!", DialogResult.Yes))
         Assert.Equal("False/True/pk;fk", geladen)
-        Assert.Equal({"txtKundename/", "linLinie1/"}, BerichtNamen(db))
+        Assert.Equal({"txtKundename/", "linLinie1/"}, Namen(db, "rptKunden"))
         ImDialog(app, Sub(f) Waehlen(f, 1, "frmKunden"), Antwort("Achtung!", DialogResult.Yes))
         Assert.Contains("cboOrt/", Namen(db, "frmKunden"))
     End Sub
-
-    Private Shared Function BerichtNamen(ByVal db As String) As List(Of String)
-        Dim app As New Microsoft.Office.Interop.Access.Application
-        app.OpenCurrentDatabase(db)
-        app.DoCmd.OpenReport("rptKunden", Microsoft.Office.Interop.Access.AcView.acViewDesign)
-        Return app.Reports("rptKunden").Controls.Cast(Of Microsoft.Office.Interop.Access.Control)().Select(Function(c) c.Name & "/" & c.Tag).ToList()
-    End Function
 
     <Fact>
     Public Sub OptionenUmfang_CodeUndAbfragenWerdenMitUmbenannt()
