@@ -119,6 +119,7 @@ Namespace Global.System.Data.OleDb
         ''' <summary>Schreibt die Änderungen der Tabelle mit den Befehlen, die der OleDbCommandBuilder erzeugt.</summary>
         Public Function Update(ByVal dataTable As DataTable) As Integer
             Using da = Inner()
+                ' Der Builder hängt sich an den Adapter und liefert ihm Insert, Update und Delete.
                 Dim builder = If(MitBuilder, New SqliteCommandBuilder(da), Nothing)
                 Return da.Update(dataTable)
             End Using
