@@ -55,8 +55,9 @@ Module RibbonXml
             erg1 = "        <group id='grpWeitereTools' label='Weitere Tools'>"
             For Each dr In ds.Tables(0).Rows
                 ' Every configured tool becomes a button that calls showAddIn. Its tag carries the
-                ' launch target that the callback receives.
-                erg += "         <button id='" & gibId(dr) & "'                 size = '" & gibSize(dr) & "'                 label = '" & gibLabel(dr) & "'                 screentip = '" & gibScreentip(dr) & "'                 imageMso = '" & gibImageMso(dr) & "'                 onAction='showAddIn'                 tag='" & gibTag(dr) & "'/>"
+                ' launch target that the callback receives. The other values are escaped
+                ' for XML attributes, so names such as "Müller & Söhne" keep the ribbon loadable.
+                erg += "         <button id='" & gibId(dr) & "'                 size = '" & System.Security.SecurityElement.Escape(gibSize(dr)) & "'                 label = '" & System.Security.SecurityElement.Escape(gibLabel(dr)) & "'                 screentip = '" & System.Security.SecurityElement.Escape(gibScreentip(dr)) & "'                 imageMso = '" & System.Security.SecurityElement.Escape(gibImageMso(dr)) & "'                 onAction='showAddIn'                 tag='" & System.Security.SecurityElement.Escape(gibTag(dr)) & "'/>"
             Next
             ' This launcher is the same as in the default group, so both variants open showForm.
             erg2 = "         <dialogBoxLauncher>" & _
@@ -75,9 +76,10 @@ Module RibbonXml
         Try
             Dim erg As String
             erg = "btn"
-            ' Only spaces are removed from the name. Appending pkID keeps ids distinct for tools
-            ' with the same name, e.g. "Mein Tool" with pkID 7 gives "btnMeinTool7".
-            erg += Replace(dr("ToolName").ToString, " ", "")
+            ' Only the characters an id may hold are kept, so spaces and signs such as "&" or "'"
+            ' are removed. Appending pkID keeps ids distinct for tools with the same name, e.g.
+            ' "Mein Tool" with pkID 7 gives "btnMeinTool7".
+            erg += System.Text.RegularExpressions.Regex.Replace(dr("ToolName").ToString, "[^\w.-]", "")
             erg += dr("pkID").ToString
             Return erg
         Catch ex As Exception

@@ -90,6 +90,8 @@ Public Class frmKonfiguration
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            dFileDialog.Dispose()
         End Try
     End Sub
 
@@ -118,7 +120,9 @@ Public Class frmKonfiguration
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Try
             ' Saving must come before the ribbon reload so the reconnected add-in sees the new
-            ' rows.
+            ' rows. The cell and the row still in edit are committed first, so Update sees them.
+            dgvKonfiguration.EndEdit()
+            BindingContext(sTable).EndCurrentEdit()
             sAdapter.Update(sTable)
             ReloadRibbon()
 

@@ -34,14 +34,14 @@ Public Class ConnectTests
         Activator.CreateInstance(da.GetType().Assembly.GetType("System.Data.OleDb.OleDbCommandBuilder"), da)
         Dim ds As New System.Data.DataSet
         da.Fill(ds, "K")
-        ds.Tables("K").Rows.Add(Nothing, "Mein Tool", "/tools/", "Abc.accdb", "Start", "", "Tipp", "")
+        ds.Tables("K").Rows.Add(Nothing, "Müller & Söhne's", "/tools/", "Abc.accdb", "Start", "", "Tipp <mehr>", "")
         ds.Tables("K").Rows.Add(Nothing, " ", "", "", "", "normal", "", "HappyFace")
         da.Update(ds.Tables("K"))
         Dim xml = XDocument.Parse(AddIn(app).GetCustomUI("Microsoft.Access.Database"))
         Dim knoepfe = xml.Descendants().Where(Function(x) CStr(x.Attribute("onAction")) = "showAddIn").ToList()
-        Assert.Equal({"btnMeinTool1", "btn2"}, knoepfe.Select(Function(k) CStr(k.Attribute("id"))))
+        Assert.Equal({"btnMüllerSöhnes1", "btn2"}, knoepfe.Select(Function(k) CStr(k.Attribute("id"))))
         Dim attribute = {"size", "label", "screentip", "imageMso", "tag"}
-        Assert.Equal({"large", "Mein Tool", "Tipp", "ChangeToTentativeAcceptInvitation", "/tools/Abc.Start"}, attribute.Select(Function(a) CStr(knoepfe(0).Attribute(a))))
+        Assert.Equal({"large", "Müller & Söhne's", "Tipp <mehr>", "ChangeToTentativeAcceptInvitation", "/tools/Abc.Start"}, attribute.Select(Function(a) CStr(knoepfe(0).Attribute(a))))
         Assert.Equal({"normal", "???", "???", "HappyFace", "."}, attribute.Select(Function(a) CStr(knoepfe(1).Attribute(a))))
     End Sub
 

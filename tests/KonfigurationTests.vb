@@ -32,6 +32,10 @@ Public Class KonfigurationTests
                                                  Assert.Equal({"large", "normal"}, CType(dgv.Columns("Groesse"), DataGridViewComboBoxColumn).Items.Cast(Of String)())
                                                  Tabelle(f).Rows.Add(Nothing, "Mein Tool", Nothing, Nothing, "Start", "normal", "Startet mein Tool", "HappyFace")
                                                  ZelleKlicken(dgv, 7, GridZeile(dgv, "Mein Tool").Index)
+                                                 ' Eine Zelle bearbeiten und OK klicken, ohne die Zeile zu verlassen.
+                                                 dgv.CurrentCell = GridZeile(dgv, "Mein Tool").Cells("Screentip")
+                                                 dgv.BeginEdit(True)
+                                                 dgv.EditingControl.Text = "Neuer Tipp"
                                                  Klick(f, "cmdOK")
                                              End Sub),
                  Schritt("Add-In auswählen", Sub(f)
@@ -57,7 +61,7 @@ Public Class KonfigurationTests
         Team_Braritor_Tools.Hilfsfunktionen.myOptionen.DatenKonfiguration().Fill(zeilen)
         ' Monos DataGridView legt beim Wechsel der Zeile leere Zeilen an; sie zählen hier nicht.
         Dim zeile = zeilen.Tables(0).Rows.Cast(Of DataRow)().Single(Function(r) Not IsDBNull(r("ToolName")))
-        Assert.Equal({Path.GetDirectoryName(bib) & Path.DirectorySeparatorChar, "Bibliothek.accda", "normal"}, {zeile("Pfad"), zeile("Datei"), zeile("Groesse")})
+        Assert.Equal({Path.GetDirectoryName(bib) & Path.DirectorySeparatorChar, "Bibliothek.accda", "normal", "Neuer Tipp"}, {zeile("Pfad"), zeile("Datei"), zeile("Groesse"), zeile("Screentip")})
     End Sub
 
     <Fact>
