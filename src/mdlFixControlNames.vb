@@ -37,6 +37,10 @@ Module mdlFixControlNames
     ''' cases. Slot 0 is unused.
     ''' </summary>
     Dim strCtlPraefix(25) As String
+    ''' <summary>
+    ''' Numbers the controls that fNumberControls names by type. Set to 0 for each form or report.
+    ''' </summary>
+    Private intCtlSeqNum As Integer
 
     Public Sub WarnungAnzeigen(ByVal ObjectType As Access.AcObjectType, ByVal ObjektName As String, ByVal NameKonvention As String)
 
@@ -127,6 +131,7 @@ Module mdlFixControlNames
         Dim astrControls() As String
         Dim ctl As Access.Control
 
+        intCtlSeqNum = 0
         ' Split on ";" on every run, so "ab;cd" gives two prefixes.
         If Optionen.fIgnoreDFP = True Then
             strDataFieldPraefix = Split(Optionen.strDFP, ";")
@@ -202,6 +207,7 @@ Module mdlFixControlNames
         Dim astrControls() As String
         Dim ctl As Access.Control
 
+        intCtlSeqNum = 0
         If Optionen.fIgnoreDFP = True Then
             strDataFieldPraefix = Split(Optionen.strDFP, ";")
         End If
@@ -221,7 +227,8 @@ Module mdlFixControlNames
         If Optionen.fNoEventProc = True Then
             ReDim aProcedures(0)
         End If
-        If Optionen.fChangeProcStartLine = True Then
+        If Optionen.fNoEventProc = True Or _
+            Optionen.fChangeProcStartLine = True Then
             If appAcc.Reports(ReportName).HasModule Then
                 ListAllProcedures("Report_" & ReportName)
             Else
@@ -265,7 +272,6 @@ Module mdlFixControlNames
 
         Dim strCtlPraeNamNeu As String
         Dim ctl As Access.Control
-        Dim intCtlSeqNum As Integer
         Dim rey As Object
         Dim strMeldung As String
         Dim strTitel As String
@@ -754,9 +760,10 @@ Schritt2:
 
     ''' <summary>
     ''' Names longer than 64 characters are cut to 64. On a name clash (error 2104) a counter is
-    ''' appended and the assignment is retried until a free name is found.
+    ''' appended and the assignment is retried until a free name is found. NameNeu hands the name
+    ''' the control got back to the caller, which changes code and queries to it.
     ''' </summary>
-    Private Sub RenameControl(ByVal ctl As Access.Control, ByVal NameNeu As String)
+    Private Sub RenameControl(ByVal ctl As Access.Control, ByRef NameNeu As String)
 
         On Error GoTo err_Rename
 
@@ -771,7 +778,8 @@ Schritt2:
         Exit Sub
 
 err_Rename:
-        ' Only error 2104 is retried. On any other error the control keeps its previous name.
+        ' Only error 2104 is retried. On any other error the control keeps its previous name, and
+        ' NameNeu is emptied so that the caller changes no code or query.
         If Err.Number = 2104 Then
             ' Dann kam ein Wert für die eindeutige Namenserkennung dazu.
             lngVersuch = lngVersuch + 1
@@ -800,6 +808,7 @@ err_Rename:
             ' Resume runs the failing ctl.Name assignment again with the adjusted NameNeu.
             Resume
         End If
+        NameNeu = vbNullString
 
     End Sub
 
@@ -867,15 +876,16 @@ err_Rename:
     End Sub
 
     ''' <summary>
-    ''' Compares procedure names against the control name by prefix. Nothing entries are skipped. If
-    ''' nothing matches, the result is False.
+    ''' Compares procedure names against the control name and "_" by prefix, so "Text10_Click" is
+    ''' not taken for a procedure of "Text1". Nothing entries are skipped. If nothing matches, the
+    ''' result is False.
     ''' </summary>
     Private Function ContolHasProcedure(ByVal ControlName As String) As Boolean
 
         Dim z As Integer
 
         For z = 0 To UBound(aProcedures)
-            If aProcedures(z) IsNot Nothing AndAlso aProcedures(z).StartsWith(ControlName) Then
+            If aProcedures(z) IsNot Nothing AndAlso aProcedures(z).StartsWith(ControlName & "_") Then
                 Return True
             End If
         Next
@@ -908,7 +918,7 @@ err_Rename:
         ' the procedure stays tied to the renamed control. With the option set, FindAndReplace
         ' covers the whole module instead.
         For z = 0 To UBound(aProcedures)
-            If aProcedures(z).StartsWith(ControlNameAlt) Then
+            If aProcedures(z).StartsWith(ControlNameAlt & "_") Then
                 If Optionen.fChangeCodeModul = False Then
                     lngLine = mdl.ProcBodyLine(aProcedures(z), Microsoft.Vbe.Interop.vbext_ProcKind.vbext_pk_Proc)
                     strAlt = mdl.Lines(lngLine, 1)
@@ -955,8 +965,10 @@ err_Rename:
     End Sub
 
     ''' <summary>
-    ''' Find runs without case matching and without whole-word matching. After each replacement the
-    ''' search continues one line lower.
+    ''' Find runs without case matching and without whole-word matching. Replace changes the name
+    ''' only where it is not part of a longer name (no letter, digit or "_" before it, no letter
+    ''' or digit after it), so "Text1" leaves "Text10" alone but changes "Text1_Click". After each replacement the search continues one line lower, over
+    ''' the same range as the first search.
     ''' </summary>
     Private Sub FindAndReplace(ByRef mdl As CodeModule, _
                                    ByVal ControlNameAlt As String, _
@@ -975,13 +987,14 @@ err_Rename:
             ' twice and the loop cannot run forever.
             If StartLine > BisZeileNummer Then
                 strAlt = mdl.Lines(StartLine, System.Math.Abs(EndLine - StartLine) + 1)
-                strNeu = Replace(strAlt, ControlNameAlt, ControlNameNeu)
+                strNeu = System.Text.RegularExpressions.Regex.Replace(strAlt, "(?<!\w)" & System.Text.RegularExpressions.Regex.Escape(ControlNameAlt) & "(?![^\W_])", Function(m) ControlNameNeu)
                 mdl.ReplaceLine(StartLine, strNeu)
                 BisZeileNummer = StartLine
             Else
                 Exit While
             End If
             StartLine = StartLine + 1
+            StartCol = 0 : EndLine = 0 : EndCol = 0
         End While
 
     End Sub

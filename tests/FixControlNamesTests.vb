@@ -147,14 +147,42 @@ Public Class FixControlNamesTests
             "Begin TextBox" & vbLf & "Name =""Text1""" & vbLf & "ControlSource =""Ort""" & vbLf & "End" & vbLf &
             "Begin TextBox" & vbLf & "Name =""Text2""" & vbLf & "ControlSource =""ort""" & vbLf & "End" & vbLf &
             "Begin TextBox" & vbLf & "Name =""Text3""" & vbLf & "ControlSource =""ORT""" & vbLf & "Tag =""alt""" & vbLf & "End" & vbLf &
-            "Begin CommandButton" & vbLf & "Name =""Befehl 4""" & vbLf & "End" & vbLf & "End" & vbLf & "</Form></Database>")
+            "Begin CommandButton" & vbLf & "Name =""Befehl 4""" & vbLf & "End" & vbLf &
+            "Begin Line" & vbLf & "Name =""Linie7""" & vbLf & "End" & vbLf & "Begin Line" & vbLf & "Name =""Linie8""" & vbLf & "End" & vbLf & "End" & vbLf & "</Form></Database>")
         ImDialog(AccessStarten(db), Sub(f) Waehlen(f, 1, "frmA"), Antwort("Achtung!", DialogResult.Yes))
-        Assert.Equal({"txtOrt/Text1", "txtOrt1/Text2", "txtOrt2/alt", "cmdBefehl4/Befehl 4"}, Namen(db, "frmA"))
+        Assert.Equal({"txtOrt/Text1", "txtOrt1/Text2", "txtOrt2/alt", "cmdBefehl4/Befehl 4", "linLinie1/Linie7", "linLinie2/Linie8"}, Namen(db, "frmA"))
+    End Sub
+
+    ''' <summary>Die Codezeilen eines Formulars nach "CodeBehindForm".</summary>
+    Private Shared Function Code(ByVal db As String, ByVal formular As String) As IEnumerable(Of String)
+        Return Objekt(db, "Form", formular).Replace(vbCr, "").Split(ChrW(10)).SkipWhile(Function(z) z <> "CodeBehindForm").Skip(1).Where(Function(z) z <> "")
+    End Function
+
+    <Fact>
+    Public Sub CodeAnpassen_AehnlicheNamenUndNameMitZaehler()
+        Dim formular = Function(n As String) "<Form Name=""" & n & """>Begin Form" & vbLf &
+            "Begin TextBox" & vbLf & "Name =""Text1""" & vbLf & "ControlSource =""Ort""" & vbLf & "End" & vbLf &
+            "Begin TextBox" & vbLf & "Name =""Text10""" & vbLf & "ControlSource =""Ort""" & vbLf & "End" & vbLf & "End" & vbLf & "CodeBehindForm" & vbLf &
+            "Private Sub Text1_Click()" & vbLf & "    Me!Text10 = Text1" & vbLf & "    Text1.Requery" & vbLf & "End Sub" & vbLf & "Private Sub Text10_Click()" & vbLf & "End Sub" & vbLf & "</Form>"
+        Dim db = NeueDatenbank("<Database Password="""" Compiled=""True"">" & formular("frmA") & formular("frmB") & "<Module Name=""mdlA"">MsgBox [Forms]![frmA]![Text10]</Module></Database>")
+        Dim app = AccessStarten(db)
+        ImDialog(app, Sub(f)
+                          Feld(Of CheckBox)(f, "chkChangeCodeProjekt").Checked = True
+                          Waehlen(f, 1, "frmA")
+                      End Sub, Antwort("Achtung!", DialogResult.Yes))
+        Assert.Equal({"Private Sub txtOrt_Click()", "    Me!txtOrt1 = txtOrt", "    txtOrt.Requery", "End Sub", "Private Sub txtOrt1_Click()", "End Sub"}, Code(db, "frmA"))
+        Assert.Equal("MsgBox [Forms]![frmA]![txtOrt1]", Objekt(db, "Module", "mdlA").Trim())
+        ' Nur die Kopfzeilen der Ereignisprozeduren.
+        ImDialog(app, Sub(f)
+                          Feld(Of CheckBox)(f, "chkChangeProcStartLine").Checked = True
+                          Waehlen(f, 1, "frmB")
+                      End Sub, Antwort("Achtung!", DialogResult.Yes))
+        Assert.Equal({"Private Sub txtOrt_Click()", "    Me!Text10 = Text1", "    Text1.Requery", "End Sub", "Private Sub txtOrt1_Click()", "End Sub"}, Code(db, "frmB"))
     End Sub
 
     <Fact>
     Public Sub OptionenUmfang_SteuerelementeMitEreignisprozedurBleiben()
-        Dim db = NeueDatenbank()
+        Dim db = NeueDatenbank(IO.File.ReadAllText(IO.Path.Combine(Ordner, "Beispiel.accdb")).Replace("</Report>", "CodeBehindReport" & vbLf & "Private Sub Text0_Click()" & vbLf & "End Sub" & vbLf & "</Report>"))
         Dim app = AccessStarten(db)
         ImDialog(app, Sub(f)
                          Feld(Of CheckBox)(f, "chkChangeCodeModul").Checked = True
@@ -164,5 +192,10 @@ Public Class FixControlNamesTests
                      End Sub, Antwort("Achtung!", DialogResult.Yes))
         Assert.Contains("Befehl4/", Namen(db, "frmKunden"))
         Assert.Contains("Private Sub Befehl4_Click()", Objekt(db, "Form", "frmKunden"))
+        ImDialog(app, Sub(f)
+                         Feld(Of CheckBox)(f, "chkNoEventProc").Checked = True
+                         Waehlen(f, 2, "rptKunden")
+                     End Sub, Antwort("Achtung!", DialogResult.Yes))
+        Assert.Equal({"Text0/", "linLinie1/Linie1"}, Namen(db, "rptKunden"))
     End Sub
 End Class
