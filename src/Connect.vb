@@ -79,6 +79,7 @@ Public Class Connect
         End Select
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Public Sub showAddIn(ByVal control As Microsoft.Office.Core.IRibbonControl)

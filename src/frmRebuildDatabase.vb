@@ -119,8 +119,8 @@ Public Class frmRebuildDatabase
         End If
         ' Dir returns an empty string when no file matches.
         If Dir(strDBNeuPfad & strDBNeuName) <> vbNullString Then
-            ' Index 1 is "Überschreiben": nothing is asked, and the run goes on with the existing
-            ' file in place.
+            ' Index 1 is "Überschreiben": nothing is asked. Once overwriting is confirmed or chosen,
+            ' the existing file is deleted, so the copy is built into a fresh file.
             Select Case cboDateiBereitsVorhanden.SelectedIndex
                 Case 0
                     strTitle = _
@@ -133,6 +133,7 @@ Public Class frmRebuildDatabase
                     End If
                 Case 1
             End Select
+            System.IO.File.Delete(strDBNeuPfad & strDBNeuName)
         End If
         Try
             ' The result tab is cleared and shown before the first step, so progress lines appear
@@ -232,11 +233,13 @@ Public Class frmRebuildDatabase
             End If
 
             System.IO.File.Delete(strDBNeuPfad & "CurrObj.txt")
-            ' The copy is closed and appNew released before compacting, so the compact step is
-            ' handed a file that appNew no longer has open.
+            ' The copy is closed, appNew quit and released before compacting, so the compact step is
+            ' handed a file that appNew no longer has open. Finally then has nothing left to do.
             appNew.CloseCurrentDatabase()
+            appNew.Quit()
             GC.Collect()
             If Runtime.InteropServices.Marshal.IsComObject(appNew) Then Runtime.InteropServices.Marshal.ReleaseComObject(appNew)
+            appNew = Nothing
             If chkCompactNewDB.Checked Then
                 ErgebnisEintragen("- Datenbank wird komprimiert ...", fNewRowBefore:=False, fNewRowAfter:=False)
                 ' Gets the full path of the copy, which is closed by now. A False result stops the
@@ -252,7 +255,11 @@ Public Class frmRebuildDatabase
         Finally
             System.IO.File.Delete(strDBNeuPfad & "CurrObj.txt")
             GC.Collect()
-            If Runtime.InteropServices.Marshal.IsComObject(appNew) Then Runtime.InteropServices.Marshal.ReleaseComObject(appNew)
+            ' appNew is Nothing when the first export failed or the run came through.
+            If appNew IsNot Nothing Then
+                appNew.Quit()
+                If Runtime.InteropServices.Marshal.IsComObject(appNew) Then Runtime.InteropServices.Marshal.ReleaseComObject(appNew)
+            End If
         End Try
 
     End Sub
@@ -307,9 +314,9 @@ Public Class frmRebuildDatabase
             appNew.OpenCurrentDatabase(strDBNeuPfad & strDBNeuName, False)
             KopieOeffnen = True
         Catch comx As Runtime.InteropServices.COMException
-            ' Only this one COM error code produces a message. It is reported as a wrong password
-            ' when the box holds text and as a missing password when the box is blank. Any other
-            ' failure returns False silently, and the caller stops.
+            ' This one COM error code is reported as a wrong password when the box holds text and
+            ' as a missing password when the box is blank. Any other failure shows its own
+            ' message. Either way False is returned, and the caller stops.
             If comx.ErrorCode = -2146825257 Then
                 If Not String.IsNullOrWhiteSpace(txtPWD.Text) Then
                     tabSchritte.SelectedTab = pgeDatenbank
@@ -330,11 +337,15 @@ Public Class frmRebuildDatabase
                         "Bitte erfassen Sie das Datenbankpasswort."
                     MsgBox(strText, MsgBoxStyle.Exclamation, strTitle)
                 End If
+            Else
+                MsgBox(comx.Message, MsgBoxStyle.Exclamation, "Aktion abgebrochen!")
             End If
             KopieOeffnen = False
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Aktion abgebrochen!")
             KopieOeffnen = False
         Finally
+            If dbsNew IsNot Nothing Then dbsNew.Close()
             dbsNew = Nothing
         End Try
 
@@ -695,11 +706,12 @@ Public Class frmRebuildDatabase
         ' =================================================================================================
         ' Alle bestehenden Verweise entfernen.
         ' =================================================================================================
-        For Each ref In appNew.References
+        For Each ref In appNew.References.Cast(Of Access.Reference)().ToList()
             With ref
-                ' Non-built-in references are removed from the copy first. This way the add loop
-                ' below starts from built-in references only and does not meet the same library
-                ' twice.
+                ' Non-built-in references are removed from the copy first, from a list taken
+                ' beforehand so that a removal does not skip the next reference. This way the add
+                ' loop below starts from built-in references only and does not meet the same
+                ' library twice.
                 If .BuiltIn = False Then
                     appNew.References.Remove(ref)
                 End If
@@ -800,7 +812,8 @@ Public Class frmRebuildDatabase
             ' =================================================================================================
             ' Nur der Pfad unterhalb von "HKEY_CURRENT_USER" ist relevant.
             ' =================================================================================================
-            regKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\Team-Braritor-Tools\TM RebuildDatabase", True)
+            ' CreateSubKey opens the key for writing and creates it when it does not exist yet.
+            regKey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\VB and VBA Program Settings\Team-Braritor-Tools\TM RebuildDatabase")
             regKey.SetValue("PathDoesNotExist", cboPfadNichtVorhanden.SelectedIndex.ToString)
             regKey.SetValue("FileAlreadyExists", cboDateiBereitsVorhanden.SelectedIndex.ToString)
             regKey.SetValue("ExtractPrinterSectionFromForms", chkExtractPrinterFromForms.Checked.ToString)
@@ -812,7 +825,7 @@ Public Class frmRebuildDatabase
         Catch ex As Exception
             Throw
         Finally
-            regKey.Close()
+            If regKey IsNot Nothing Then regKey.Close()
         End Try
 
     End Sub

@@ -16,9 +16,9 @@ Module mdlOptionen
             objRegistry = My.Computer.Registry.CurrentUser.OpenSubKey(KeyName, True)
             If objRegistry Is Nothing Then
                 ' Schlüssel exisitert nicht, anlegen und öffnen
-                My.Computer.Registry.CurrentUser.CreateSubKey(KeyName)
+                My.Computer.Registry.CurrentUser.CreateSubKey(KeyName).Close()
                 ' The key is reopened so that objRegistry holds a writable handle, since
-                ' CreateSubKey's result is not kept.
+                ' CreateSubKey's handle is closed at once.
                 objRegistry = My.Computer.Registry.CurrentUser.OpenSubKey(KeyName, True)
             End If
             ' Wert aus Registrierung holen
@@ -50,7 +50,7 @@ Module mdlOptionen
             objRegistry = My.Computer.Registry.CurrentUser.OpenSubKey(KeyName, True)
             If objRegistry Is Nothing Then
                 ' Schlüssel exisitert nicht, anlegen und öffnen
-                My.Computer.Registry.CurrentUser.CreateSubKey(KeyName)
+                My.Computer.Registry.CurrentUser.CreateSubKey(KeyName).Close()
                 objRegistry = My.Computer.Registry.CurrentUser.OpenSubKey(KeyName, True)
             End If
             ' Wert aus Registrierung holen
@@ -81,7 +81,7 @@ Module mdlOptionen
             objRegistry = My.Computer.Registry.CurrentUser.OpenSubKey(KeyName, True)
             If objRegistry Is Nothing Then
                 ' Schlüssel exisitert nicht, anlegen und öffnen
-                My.Computer.Registry.CurrentUser.CreateSubKey(KeyName)
+                My.Computer.Registry.CurrentUser.CreateSubKey(KeyName).Close()
                 objRegistry = My.Computer.Registry.CurrentUser.OpenSubKey(KeyName, True)
             End If
             ' Wert aus Registrierung holen

@@ -319,6 +319,11 @@ Namespace Microsoft.Office.Interop.Access
             OffeneForms.Clear() : OffeneReports.Clear() : AndereOffene.Clear()
         End Sub
 
+        ''' <summary>Beendet Access; der Stand-in läuft im Prozess des Aufrufers und schließt nur die Datenbank.</summary>
+        Public Sub Quit()
+            CloseCurrentDatabase()
+        End Sub
+
         Private Function Offen() As Datei
             If Dat Is Nothing Then Throw New COMException("Es ist keine Datenbank geöffnet.", &H800A09E9)
             Return Dat

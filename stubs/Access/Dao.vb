@@ -50,6 +50,10 @@ Namespace Microsoft.Office.Interop.Access.Dao
             End Get
         End Property
 
+        ''' <summary>Der Stand-in hält die Datei nicht offen; es bleibt nichts zu schließen.</summary>
+        Public Sub Close()
+        End Sub
+
         Public ReadOnly Property Properties As Properties
             Get
                 Return New Properties(Dat)
