@@ -38,7 +38,8 @@ Module mdlFixControlNames
     ''' </summary>
     Dim strCtlPraefix(25) As String
     ''' <summary>
-    ''' Numbers the controls that fNumberControls names by type. Set to 0 for each form or report.
+    ''' The last number given to a control that fNumberControls numbers (images, lines, rectangles
+    ''' ...). Set to 0 for each form or report, so its controls are numbered 1, 2, 3 in turn.
     ''' </summary>
     Private intCtlSeqNum As Integer
 
@@ -967,8 +968,8 @@ err_Rename:
     ''' <summary>
     ''' Find runs without case matching and without whole-word matching. Replace changes the name
     ''' only where it is not part of a longer name (no letter, digit or "_" before it, no letter
-    ''' or digit after it), so "Text1" leaves "Text10" alone but changes "Text1_Click". After each replacement the search continues one line lower, over
-    ''' the same range as the first search.
+    ''' or digit after it), so "Text1" leaves "Text10" alone but changes "Text1_Click". After each
+    ''' replacement the search continues one line lower, over the same range as the first search.
     ''' </summary>
     Private Sub FindAndReplace(ByRef mdl As CodeModule, _
                                    ByVal ControlNameAlt As String, _
