@@ -151,7 +151,7 @@ Module mdlFixControlNames
         frm = appAcc.Forms(FormName)
 
         ' The procedure list is built from the old names before any control is renamed. Without a
-        ' module the list holds a single Nothing entry. ContolHasProcedure skips it, and
+        ' module the list holds a single Nothing entry. ControlHasProcedure skips it, and
         ' ChangeAllCodeInModul returns before reading it.
         If Optionen.fNoEventProc = True Or _
             Optionen.fChangeProcStartLine = True Then
@@ -273,18 +273,18 @@ Module mdlFixControlNames
 
         Dim strCtlPraeNamNeu As String
         Dim ctl As Access.Control
-        Dim rey As Object
+        Dim objObjekt As Object
         Dim strMeldung As String
         Dim strTitel As String
 
         Select Case ObjectType
             Case AcObjectType.acForm
-                rey = appAcc.Forms(strObjektName)
-                ' The control is looked up by its queued old name. rey supplies the owner's name
-                ' for the label check.
+                objObjekt = appAcc.Forms(strObjektName)
+                ' The control is looked up by its queued old name. objObjekt supplies the owner's
+                ' name for the label check.
                 ctl = appAcc.Forms(strObjektName).Controls(strCtlName)
             Case AcObjectType.acReport
-                rey = appAcc.Reports(strObjektName)
+                objObjekt = appAcc.Reports(strObjektName)
                 ctl = appAcc.Reports(strObjektName).Controls(strCtlName)
             Case Else
                 Throw New ArgumentException("ObjectType " & ObjectType.ToString & "nicht implementiert.")
@@ -293,7 +293,7 @@ Module mdlFixControlNames
         ' This check runs before the Tag is written, so a skipped control keeps both its Tag and
         ' its name.
         If Optionen.fNoEventProc = True Then
-            If ContolHasProcedure(ctl.Name) = True Then
+            If ControlHasProcedure(ctl.Name) = True Then
                 'Wenn es für das Objekt bereits ein Eventprozedur gibt, dann Funktion abbrechen
                 Exit Sub
             End If
@@ -334,7 +334,7 @@ Module mdlFixControlNames
                     ' A label whose Parent is not the form or report itself is attached to another
                     ' control. It takes the parent's name without its lowercase prefix. Example:
                     ' parent "txtKundenName" with label prefix "lbl" gives "lblKundenName".
-                    If ctl.Parent.Name <> rey.Name Then
+                    If ctl.Parent.Name <> objObjekt.Name Then
                         strCtlPraeNamNeu = strCtlPraefix(2) & OhnePraefix(ctl.Parent.Name.ToString())
                         RenameControl(ctl, strCtlPraeNamNeu)
                     ElseIf Len(Trim(ctl.Caption.ToString())) > 0 Then
@@ -584,9 +584,9 @@ Module mdlFixControlNames
                     End If
                 End If
 
-            ' These numeric type codes map to slots 21 to 25 of the prefix table loaded in
+            ' These control types map to slots 21 to 25 of the prefix table loaded in
             ' LoadKonvention.
-            Case 126
+            Case AcControlType.acAttachment
                 If ctl.Name.StartsWith(strCtlPraefix(21)) = False Then
                     If Len(ctl.ControlSource) > 0 Then
                         strCtlPraeNamNeu = strCtlPraefix(21) & NameAnpassen(ctl.ControlSource.ToString(), Optionen.fIgnoreDFP)
@@ -600,7 +600,7 @@ Module mdlFixControlNames
                     End If
                 End If
 
-            Case 127
+            Case AcControlType.acEmptyCell
                 If ctl.Name.StartsWith(strCtlPraefix(22)) = False Then
                     If Optionen.fNumberControls = True Then
                         intCtlSeqNum = intCtlSeqNum + 1
@@ -612,7 +612,7 @@ Module mdlFixControlNames
                     End If
                 End If
 
-            Case 128
+            Case AcControlType.acWebBrowser
                 If ctl.Name.StartsWith(strCtlPraefix(23)) = False Then
                     ' A source beginning with "=" is an expression and is not used as the name for
                     ' this type. The attached label's caption or the current name is used instead.
@@ -628,7 +628,7 @@ Module mdlFixControlNames
                     End If
                 End If
 
-            Case 129
+            Case AcControlType.acNavigationControl
                 If ctl.Name.StartsWith(strCtlPraefix(24)) = False Then
                     ' Every control of this type gets the same base text. If that name is already
                     ' in use, RenameControl appends a counter.
@@ -636,7 +636,7 @@ Module mdlFixControlNames
                     RenameControl(ctl, strCtlPraeNamNeu)
                 End If
 
-            Case 130
+            Case AcControlType.acNavigationButton
                 If ctl.Name.StartsWith(strCtlPraefix(25)) = False Then
                     If Len(Trim(ctl.Caption.ToString())) > 0 Then
                         strCtlPraeNamNeu = strCtlPraefix(25) & NameAnpassen(ctl.Caption.ToString(), False)
@@ -660,7 +660,7 @@ Module mdlFixControlNames
         ' is already prefixed or of unknown type. The = operator treats Nothing as equal to an
         ' empty string, so the code and query updates are skipped in that case.
         If strCtlPraeNamNeu = vbNullString Then
-            GoTo Schritt2
+            GoTo Aufraeumen
         End If
 
         ' strCtlName still holds the old name, which is what the code and query updates search
@@ -677,8 +677,8 @@ Module mdlFixControlNames
             ChangeQueryString(strCtlName, strCtlPraeNamNeu, ObjectType, strObjektName)
         End If
 
-Schritt2:
-        rey = Nothing
+Aufraeumen:
+        objObjekt = Nothing
         ctl = Nothing
 
     End Sub
@@ -832,7 +832,7 @@ err_Rename:
     ''' <summary>
     ''' Lists the procedure names of the object's class module in order, starting after the
     ''' declaration section. Event procedures are named after their control, for example
-    ''' "txtName_Click". ContolHasProcedure and ChangeAllCodeInModul match on that.
+    ''' "txtName_Click". ControlHasProcedure and ChangeAllCodeInModul match on that.
     ''' </summary>
     Private Sub ListAllProcedures(ByVal ModuleName As String)
 
@@ -881,7 +881,7 @@ err_Rename:
     ''' not taken for a procedure of "Text1". Nothing entries are skipped. If nothing matches, the
     ''' result is False.
     ''' </summary>
-    Private Function ContolHasProcedure(ByVal ControlName As String) As Boolean
+    Private Function ControlHasProcedure(ByVal ControlName As String) As Boolean
 
         Dim z As Integer
 
