@@ -67,17 +67,16 @@ Public Class Optionen
 #Region "Optionen.mdb - Datei anlegen"
     Private Sub OptionenDbAnlegen()
 
-        Dim gID As New Guid("00000602-0000-0010-8000-00AA006D2EA4")
         Dim cat As ADOX.Catalog
         cat = New ADOX.Catalog
 
         Dim file As String = Pfad & Datei
         ' Engine Type=5 makes Jet create the file in Jet 4 format.
-        Dim con As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source='" & file & "'; Jet OLEDB:Engine Type=5; "
+        Dim sConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source='" & file & "'; Jet OLEDB:Engine Type=5; "
 
         Try
             ' Create writes an empty database without tables.
-            cat.Create(con)
+            cat.Create(sConnectionString)
         Catch ex As Exception
             Throw
         Finally
@@ -122,7 +121,7 @@ Public Class Optionen
         'Prüfen, ob Table vorhanden - wenn nicht, anlegen und Standardwerte einfügen
         If Not TableExist("tbl_Namenskonventionen") Then
             TabelleNamenskonventionenAnlegen()
-            TabelleNamenkonventionenFuellen()
+            TabelleNamenskonventionenFuellen()
         End If
         Return GibNamenskonventionen()
     End Function
@@ -175,14 +174,14 @@ Public Class Optionen
         End Try
     End Sub
 
-    Private Sub TabelleNamenkonventionenFuellen()
+    Private Sub TabelleNamenskonventionenFuellen()
         Dim cmd As OleDb.OleDbCommand
         ' The five default rows. Only 'Reddick VBA' and 'deutsch' are Aktivierbar and so appear in
         ' the list. 'Reddick VBA' is the only row marked Standard. Because of the unique index
         ' this may run only once, right after the table is created.
         Dim sSQLAbsolutDeutsch As String = "INSERT INTO tbl_NamensKonventionen ( Bezeichnung, Aktivierbar, Standard, Textfeld, Bezeichnungsfeld, Optionsgruppe, Optionsfeld, Kontrollkaestchen, Umschaltflaeche, Kombinationsfeld, Listenfeld, Befehlsschaltflaeche, Bild, OLEObjektfeld, GebObjektfeld, Seitenumbruch, Registersteuerelement, Registerblatt, Unterformular, Unterbericht, Linie, Rechteck, Zusatzsteuerelemt, Anlage, LeereZelle, WebBrowser, NavSteuerelement, NavSchaltflaeche ) " & _
                              "VALUES ('Bezeichnung', False, False, 'Textfeld', 'Bezeichnungsfeld', 'Optionsgruppe', 'Optionsfeld', 'Kontrollkästchen', 'Umschaltfläche', 'Kombinationsfeld', 'Listenfeld', 'Befehlsschaltfläche', 'Bild', 'OLE Objektfeld', 'Gebundenes Objektfeld', 'Seitenumbruch', 'Registersteuerelement','Registerblatt', 'Unterformular', 'Unterbericht', 'Linie', 'Rechteck', 'Zusatzsteuerelement', 'Anlage', 'Leere Zelle', 'WebBrowser', 'Navigationssteuerelement', 'Navigationsschaltfläche');"
-        Dim sSQAbsolutKonstante As String = "INSERT INTO tbl_NamensKonventionen ( Bezeichnung, Aktivierbar, Standard, Textfeld, Bezeichnungsfeld, Optionsgruppe, Optionsfeld, Kontrollkaestchen, Umschaltflaeche, Kombinationsfeld, Listenfeld, Befehlsschaltflaeche, Bild, OLEObjektfeld, GebObjektfeld, Seitenumbruch, Registersteuerelement, Registerblatt, Unterformular, Unterbericht, Linie, Rechteck, Zusatzsteuerelemt, Anlage, LeereZelle, WebBrowser, NavSteuerelement, NavSchaltflaeche ) " & _
+        Dim sSQLAbsolutKonstante As String = "INSERT INTO tbl_NamensKonventionen ( Bezeichnung, Aktivierbar, Standard, Textfeld, Bezeichnungsfeld, Optionsgruppe, Optionsfeld, Kontrollkaestchen, Umschaltflaeche, Kombinationsfeld, Listenfeld, Befehlsschaltflaeche, Bild, OLEObjektfeld, GebObjektfeld, Seitenumbruch, Registersteuerelement, Registerblatt, Unterformular, Unterbericht, Linie, Rechteck, Zusatzsteuerelemt, Anlage, LeereZelle, WebBrowser, NavSteuerelement, NavSchaltflaeche ) " & _
                              "VALUES ('Konstante', False, False, 'acTextBox', 'acLabel', 'acOptionGroup', 'acOptionButton', 'acCheckBox', 'acToggleButton', 'acComboBox', 'acListBox', 'acCommandButton', 'acImage', 'acObjectFrame', 'acBoundObjectFrame', 'acPageBreak', 'acTabCtl', 'acPage', 'acSubform', 'acSubform', 'acLine', 'acRectangle', 'acCustomControl', 'acAttachment', 'acEmptyCell', 'acWebBrowser', 'acNavigationControl', 'acNavigationButton');"
         Dim sSQLAbsolutId As String = "INSERT INTO tbl_NamensKonventionen ( Bezeichnung, Aktivierbar, Standard, Textfeld, Bezeichnungsfeld, Optionsgruppe, Optionsfeld, Kontrollkaestchen, Umschaltflaeche, Kombinationsfeld, Listenfeld, Befehlsschaltflaeche, Bild, OLEObjektfeld, GebObjektfeld, Seitenumbruch, Registersteuerelement, Registerblatt, Unterformular, Unterbericht, Linie, Rechteck, Zusatzsteuerelemt, Anlage, LeereZelle, WebBrowser, NavSteuerelement, NavSchaltflaeche ) " & _
                               "VALUES ('ID', False, False, '109', '100', '107', '105', '106', '122', '111', '110', '104', '103', '114', '108', '118', '123', '124', '112', '112', '102', '101', '119', '126', '127', '128', '129', '130');"
@@ -194,7 +193,7 @@ Public Class Optionen
             cmd = New OleDb.OleDbCommand(sSQLAbsolutDeutsch, con)
             cmd.ExecuteNonQuery()
 
-            cmd = New OleDb.OleDbCommand(sSQAbsolutKonstante, con)
+            cmd = New OleDb.OleDbCommand(sSQLAbsolutKonstante, con)
             cmd.ExecuteNonQuery()
 
             cmd = New OleDb.OleDbCommand(sSQLAbsolutId, con)
@@ -411,8 +410,6 @@ Public Class Optionen
     ''' row, then read it.
     ''' </summary>
     Public Function OptionenFixControlNames() As DataSet
-        Dim dsOptionenFixControlNames As DataSet
-
         Try
             'Prüfen, ob Table vorhanden - wenn nicht, anlegen und Standardwerte einfügen
             If Not TableExist("tbl_OptionenFixControlNames") Then
@@ -421,8 +418,7 @@ Public Class Optionen
             End If
 
             'Rückgabe Daten
-            dsOptionenFixControlNames = GibOptionenFixControlNames()
-            Return dsOptionenFixControlNames
+            Return GibOptionenFixControlNames()
         Catch ex As Exception
             Throw
         End Try
@@ -584,23 +580,14 @@ Public Class Optionen
     End Sub
 
     Private Function daDatenKonfiguration() As OleDb.OleDbDataAdapter
-        Dim dsDatenKonfiguration As OleDb.OleDbDataAdapter
-
         Try
             Dim sSQL As String = "SELECT * FROM tbl_KonfigurationAddIns"
 
             'Anlegen DataAdapter
-            dsDatenKonfiguration = New OleDb.OleDbDataAdapter(sSQL, con)
-
-            Return dsDatenKonfiguration
+            Return New OleDb.OleDbDataAdapter(sSQL, con)
 
         Catch ex As Exception
             Throw
-
-        Finally
-            ' Clearing the local in Finally does not affect the adapter already handed back by
-            ' Return.
-            dsDatenKonfiguration = Nothing
         End Try
 
     End Function
