@@ -2,7 +2,6 @@ Module RibbonXml
     Public Function getRibbonXml() As String
         Dim ds As New System.Data.DataSet
         Dim da As System.Data.OleDb.OleDbDataAdapter
-        Dim rbnAddIn As String
         Dim erg As String
 
         Try
@@ -15,11 +14,10 @@ Module RibbonXml
             Else
                 erg = getXmlWeitereAddInsFromData(ds)
             End If
-            rbnAddIn = My.Resources.TM_Tools.rbnAddIn
             ' The resource template holds the placeholder "<%WeitereAddIn%>", which is replaced by
             ' the generated group XML. If the template lacks that exact text, it is returned
             ' unchanged.
-            Return Replace(rbnAddIn, "<%WeitereAddIn%>", erg)
+            Return Replace(My.Resources.TM_Tools.rbnAddIn, "<%WeitereAddIn%>", erg)
         Catch ex As Exception
             Throw
         Finally
@@ -31,14 +29,13 @@ Module RibbonXml
 
     Private Function getXmlWeitereAddInsStandard() As String
         Try
-            Dim xml1 As String = _
+            Return _
              "        <group id='grpWeitereTools' label='Weitere Tools'>" & _
             "         <button id='btnAnleitung'                 size = 'large'                 label = 'Anleitung'                 screentip = 'Anleitung aufrufen'                 imageMso = 'FunctionsLogicalInsertGallery'                 onAction='showForm'/>" & _
             "         <dialogBoxLauncher>" & _
             "           <button id='grpWeitereTools_dlB'                   screentip = 'Weitere Tools beabeiten'                  onAction='showForm' />" & _
             "         </dialogBoxLauncher>" & _
             "         </group>"
-            Return xml1
         Catch ex As Exception
             Throw
         End Try
@@ -46,7 +43,6 @@ Module RibbonXml
 
     Private Function getXmlWeitereAddInsFromData(ByVal ds As DataSet) As String
         Dim dr As System.Data.DataRow
-        Dim dt As System.Data.DataTable
         Dim erg1 As String
         Dim erg As String
         Dim erg2 As String
@@ -67,8 +63,6 @@ Module RibbonXml
             Return erg1 & erg & erg2
         Catch ex As Exception
             Throw
-        Finally
-            dt = Nothing
         End Try
     End Function
 
