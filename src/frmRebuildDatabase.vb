@@ -250,7 +250,7 @@ Public Class frmRebuildDatabase
                 ErgebnisEintragen("erledigt!", fNewRowBefore:=False, fNewRowAfter:=True)
             End If
             ErgebnisEintragen("Die Kopie der Datenbank wurde erfolgreich erstellt.", fNewRowBefore:=True, fNewRowAfter:=True)
-        Catch exx As Exception
+        Catch ex As Exception
             Throw
         Finally
             System.IO.File.Delete(strDBNeuPfad & "CurrObj.txt")
@@ -363,13 +363,11 @@ Public Class frmRebuildDatabase
 
         Dim fls As System.IO.FileStream
         Dim tra As System.IO.StreamReader
-        Dim strText As String
 
         fls = New System.IO.FileStream(strDatei, IO.FileMode.Open, IO.FileAccess.Read)
         tra = New System.IO.StreamReader(fls, System.Text.Encoding.Default, True)
         Try
-            strText = tra.ReadToEnd
-            TextAusDateiEinlesen = strText
+            TextAusDateiEinlesen = tra.ReadToEnd
         Catch myEx As Exception
             Throw
         Finally
@@ -427,7 +425,6 @@ Public Class frmRebuildDatabase
         ' =================================================================================================
 
         Dim rgx As Regex
-        Dim strTextNew As String
 
         rgx = New Regex( _
             "\n(\s)+" & _
@@ -435,8 +432,7 @@ Public Class frmRebuildDatabase
             RegexOptions.Singleline _
             )
         Try
-            strTextNew = rgx.Replace(strText, String.Empty)
-            ExtractNoSaveCTI = strTextNew
+            ExtractNoSaveCTI = rgx.Replace(strText, String.Empty)
         Catch
             Throw
         End Try
@@ -498,7 +494,6 @@ Public Class frmRebuildDatabase
         ' =================================================================================================
 
         Dim rgx As Regex
-        Dim strTextNew As String
 
         ' =================================================================================================
         ' ########################################################
@@ -528,8 +523,7 @@ Public Class frmRebuildDatabase
             RegexOptions.Multiline _
             )
         Try
-            strTextNew = rgx.Replace(strText, String.Empty)
-            ExtractPrtMip = strTextNew
+            ExtractPrtMip = rgx.Replace(strText, String.Empty)
         Catch
             Throw
         End Try
@@ -558,7 +552,6 @@ Public Class frmRebuildDatabase
         ' =================================================================================================
 
         Dim rgx As Regex
-        Dim strTextNew As String
 
         ' =================================================================================================
         ' ########################################################
@@ -588,8 +581,7 @@ Public Class frmRebuildDatabase
             RegexOptions.Multiline _
             )
         Try
-            strTextNew = rgx.Replace(strText, String.Empty)
-            ExtractPrtDevMode = strTextNew
+            ExtractPrtDevMode = rgx.Replace(strText, String.Empty)
         Catch
             Throw
         End Try
@@ -618,7 +610,6 @@ Public Class frmRebuildDatabase
         ' =================================================================================================
 
         Dim rgx As Regex
-        Dim strTextNew As String
 
         ' =================================================================================================
         ' ########################################################
@@ -648,8 +639,7 @@ Public Class frmRebuildDatabase
             RegexOptions.Multiline _
             )
         Try
-            strTextNew = rgx.Replace(strText, String.Empty)
-            ExtractPrtDevNames = strTextNew
+            ExtractPrtDevNames = rgx.Replace(strText, String.Empty)
         Catch
             Throw
         End Try
@@ -669,7 +659,6 @@ Public Class frmRebuildDatabase
         ' =================================================================================================
 
         Dim rgx As Regex
-        Dim strTextNew As String
 
         ' \n(\s)+ - Neue Zeile, danach werden anfangs Whitespace (\s) übergangen.
         ' UnknownProp - Text "UnknownProp"
@@ -681,8 +670,7 @@ Public Class frmRebuildDatabase
             RegexOptions.Multiline _
             )
         Try
-            strTextNew = rgx.Replace(strText, String.Empty)
-            ExtractUnknownProperties = strTextNew
+            ExtractUnknownProperties = rgx.Replace(strText, String.Empty)
         Catch
             Throw
         End Try
@@ -699,9 +687,6 @@ Public Class frmRebuildDatabase
         Dim ref As Access.Reference
         Dim strGUID As String
         Dim strImportPath As String
-        Dim fDone As Boolean
-
-        fDone = False
 
         ' =================================================================================================
         ' Alle bestehenden Verweise entfernen.
@@ -733,7 +718,7 @@ Public Class frmRebuildDatabase
                     '    es GUID-Verweise sind. Dann über den GUID einbinden...
                     ' Die Kriterien, die unterschieden werden können, sind wie folgt:
                     ' =================================================================================================
-                    If CLng(ref.Kind) = 0 Then
+                    If ref.Kind = 0 Then
                         ' References of Kind 0 are added by GUID, with 0 passed as major and
                         ' minor. Every other kind is added from its full file path.
                         strGUID = ref.Guid
@@ -748,9 +733,7 @@ Public Class frmRebuildDatabase
 
         ' Returns True once both loops finish; an error in either loop leaves as an exception, not
         ' as False.
-        fDone = True
-
-        VerweiseUebernehmen = fDone
+        VerweiseUebernehmen = True
 
     End Function
 
@@ -765,16 +748,12 @@ Public Class frmRebuildDatabase
         ' Datenbank übernehmen.
         ' =================================================================================================
 
-        Dim fDone As Boolean
         Dim strCondCompArgs As String
-
-        fDone = False
 
         strCondCompArgs = appAcc.GetOption("Conditional Compilation Arguments").ToString
         appNew.SetOption("Conditional Compilation Arguments", strCondCompArgs)
 
-        fDone = True
-        CondCompArgsUebernehmen = fDone
+        CondCompArgsUebernehmen = True
 
     End Function
 
