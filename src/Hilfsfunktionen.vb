@@ -71,8 +71,8 @@ Module Hilfsfunktionen
     ''' </summary>
     Public Function NochDBObjekteOffen(db As Microsoft.Office.Interop.Access.Dao.Database) As Boolean
         Dim tdf As Microsoft.Office.Interop.Access.Dao.TableDef
-        Dim qfd As Microsoft.Office.Interop.Access.Dao.QueryDef
-        Dim rhlt As Byte
+        Dim qdf As Microsoft.Office.Interop.Access.Dao.QueryDef
+        Dim bytStatus As Byte
         Dim i As Integer, iCount As Integer
         Dim acObj As Microsoft.Office.Interop.Access.AccessObject
         Dim strMsg As String
@@ -85,13 +85,13 @@ Module Hilfsfunktionen
 
             ' The object state is 0 when the table is not open and nonzero otherwise, so any
             ' nonzero value counts as open.
-            rhlt = Convert.ToByte(appAcc.SysCmd(
+            bytStatus = Convert.ToByte(appAcc.SysCmd(
                 Microsoft.Office.Interop.Access.AcSysCmdAction.acSysCmdGetObjectState,
                 Microsoft.Office.Interop.Access.AcObjectType.acTable,
                 tdf.Name
             ))
 
-            If rhlt <> 0 Then
+            If bytStatus <> 0 Then
                 ' Tabelle ist geöffnet.
                 strMsg = "Die Tabelle " & tdf.Name & " ist noch geöffnet." & vbCrLf &
                          "In diesem Zustand kann keine Kopie der Datenbank" & vbCrLf &
@@ -115,16 +115,16 @@ Module Hilfsfunktionen
         Next tdf
 
         ' Abfragen geöffnet?
-        For Each qfd In db.QueryDefs
-            rhlt = Convert.ToByte(appAcc.SysCmd(
+        For Each qdf In db.QueryDefs
+            bytStatus = Convert.ToByte(appAcc.SysCmd(
                 Microsoft.Office.Interop.Access.AcSysCmdAction.acSysCmdGetObjectState,
                 Microsoft.Office.Interop.Access.AcObjectType.acQuery,
-                qfd.Name
+                qdf.Name
             ))
 
-            If rhlt <> 0 Then
+            If bytStatus <> 0 Then
                 ' Abfrage ist geöffnet.
-                strMsg = "Die Abfrage " & qfd.Name & " ist noch geöffnet." & vbCrLf &
+                strMsg = "Die Abfrage " & qdf.Name & " ist noch geöffnet." & vbCrLf &
                          "In diesem Zustand kann keine Kopie der Datenbank" & vbCrLf &
                          "erstellt werden." & vbCrLf & vbCrLf &
                          "Möchten Sie die Abfrage jetzt schliessen?"
@@ -133,7 +133,7 @@ Module Hilfsfunktionen
                 If Answer = MsgBoxResult.Yes Then
                     appAcc.DoCmd.Close(
                         Microsoft.Office.Interop.Access.AcObjectType.acQuery,
-                        qfd.Name,
+                        qdf.Name,
                         Microsoft.Office.Interop.Access.AcCloseSave.acSavePrompt
                     )
                 Else
@@ -142,7 +142,7 @@ Module Hilfsfunktionen
                 End If
             End If
 
-        Next qfd
+        Next qdf
 
         ' Formulare geöffnet?
         If appAcc.Forms.Count > 0 Then
