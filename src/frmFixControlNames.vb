@@ -55,7 +55,7 @@ Public Class frmFixControlNames
     ''' leave names from the previous kind behind. cboObjektName is sorted, so index 0 is the
     ''' placeholder only while it sorts before every object name.
     ''' </summary>
-    Private Sub cboOjektArt_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboObjektArt.SelectedIndexChanged
+    Private Sub cboObjektArt_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboObjektArt.SelectedIndexChanged
 
         Dim objFormular As Access.AccessObject
         Dim objReport As Access.AccessObject

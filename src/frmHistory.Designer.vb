@@ -26,11 +26,11 @@ Partial Class frmHistory
         Me.pgeTeamBraritorTools = New System.Windows.Forms.TabPage
         Me.txtTeamBraritorTools = New System.Windows.Forms.TextBox
         Me.pgeRebuildDatabase = New System.Windows.Forms.TabPage
-        Me.txtRebuildDatase = New System.Windows.Forms.TextBox
+        Me.txtRebuildDatabase = New System.Windows.Forms.TextBox
         Me.pgeFixControlNames = New System.Windows.Forms.TabPage
         Me.txtFixControlNames = New System.Windows.Forms.TextBox
         Me.pgeWeitereAddIns = New System.Windows.Forms.TabPage
-        Me.txtWeitereAddns = New System.Windows.Forms.TextBox
+        Me.txtWeitereAddIns = New System.Windows.Forms.TextBox
         Me.tabTools.SuspendLayout()
         Me.pgeTeamBraritorTools.SuspendLayout()
         Me.pgeRebuildDatabase.SuspendLayout()
@@ -74,7 +74,7 @@ Partial Class frmHistory
         '
         'pgeRebuildDatabase
         '
-        Me.pgeRebuildDatabase.Controls.Add(Me.txtRebuildDatase)
+        Me.pgeRebuildDatabase.Controls.Add(Me.txtRebuildDatabase)
         Me.pgeRebuildDatabase.Location = New System.Drawing.Point(4, 22)
         Me.pgeRebuildDatabase.Name = "pgeRebuildDatabase"
         Me.pgeRebuildDatabase.Padding = New System.Windows.Forms.Padding(3)
@@ -83,16 +83,16 @@ Partial Class frmHistory
         Me.pgeRebuildDatabase.Text = "RebuildDatabase"
         Me.pgeRebuildDatabase.UseVisualStyleBackColor = True
         '
-        'txtRebuildDatase
+        'txtRebuildDatabase
         '
-        Me.txtRebuildDatase.Location = New System.Drawing.Point(6, 6)
-        Me.txtRebuildDatase.MaxLength = 0
-        Me.txtRebuildDatase.Multiline = True
-        Me.txtRebuildDatase.Name = "txtRebuildDatase"
-        Me.txtRebuildDatase.ReadOnly = True
-        Me.txtRebuildDatase.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtRebuildDatase.Size = New System.Drawing.Size(640, 280)
-        Me.txtRebuildDatase.TabIndex = 2
+        Me.txtRebuildDatabase.Location = New System.Drawing.Point(6, 6)
+        Me.txtRebuildDatabase.MaxLength = 0
+        Me.txtRebuildDatabase.Multiline = True
+        Me.txtRebuildDatabase.Name = "txtRebuildDatabase"
+        Me.txtRebuildDatabase.ReadOnly = True
+        Me.txtRebuildDatabase.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtRebuildDatabase.Size = New System.Drawing.Size(640, 280)
+        Me.txtRebuildDatabase.TabIndex = 2
         '
         'pgeFixControlNames
         '
@@ -118,7 +118,7 @@ Partial Class frmHistory
         '
         'pgeWeitereAddIns
         '
-        Me.pgeWeitereAddIns.Controls.Add(Me.txtWeitereAddns)
+        Me.pgeWeitereAddIns.Controls.Add(Me.txtWeitereAddIns)
         Me.pgeWeitereAddIns.Location = New System.Drawing.Point(4, 22)
         Me.pgeWeitereAddIns.Name = "pgeWeitereAddIns"
         Me.pgeWeitereAddIns.Padding = New System.Windows.Forms.Padding(3)
@@ -127,16 +127,16 @@ Partial Class frmHistory
         Me.pgeWeitereAddIns.Text = "Weitere Add-Ins"
         Me.pgeWeitereAddIns.UseVisualStyleBackColor = True
         '
-        'txtWeitereAddns
+        'txtWeitereAddIns
         '
-        Me.txtWeitereAddns.Location = New System.Drawing.Point(6, 6)
-        Me.txtWeitereAddns.MaxLength = 0
-        Me.txtWeitereAddns.Multiline = True
-        Me.txtWeitereAddns.Name = "txtWeitereAddns"
-        Me.txtWeitereAddns.ReadOnly = True
-        Me.txtWeitereAddns.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtWeitereAddns.Size = New System.Drawing.Size(640, 280)
-        Me.txtWeitereAddns.TabIndex = 1
+        Me.txtWeitereAddIns.Location = New System.Drawing.Point(6, 6)
+        Me.txtWeitereAddIns.MaxLength = 0
+        Me.txtWeitereAddIns.Multiline = True
+        Me.txtWeitereAddIns.Name = "txtWeitereAddIns"
+        Me.txtWeitereAddIns.ReadOnly = True
+        Me.txtWeitereAddIns.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtWeitereAddIns.Size = New System.Drawing.Size(640, 280)
+        Me.txtWeitereAddIns.TabIndex = 1
         '
         'frmHistory
         '
@@ -167,9 +167,9 @@ Partial Class frmHistory
     Friend WithEvents pgeRebuildDatabase As System.Windows.Forms.TabPage
     Friend WithEvents pgeTeamBraritorTools As System.Windows.Forms.TabPage
     Friend WithEvents txtTeamBraritorTools As System.Windows.Forms.TextBox
-    Friend WithEvents txtRebuildDatase As System.Windows.Forms.TextBox
+    Friend WithEvents txtRebuildDatabase As System.Windows.Forms.TextBox
     Friend WithEvents pgeFixControlNames As System.Windows.Forms.TabPage
     Friend WithEvents txtFixControlNames As System.Windows.Forms.TextBox
     Friend WithEvents pgeWeitereAddIns As System.Windows.Forms.TabPage
-    Friend WithEvents txtWeitereAddns As System.Windows.Forms.TextBox
+    Friend WithEvents txtWeitereAddIns As System.Windows.Forms.TextBox
 End Class

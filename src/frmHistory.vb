@@ -5,8 +5,8 @@ Public Class frmHistory
     ''' </summary>
     Private Sub frmHistory_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtTeamBraritorTools.Text = My.Resources.TM_Tools.HistoryTeamBraritorTools
-        txtRebuildDatase.Text = My.Resources.TM_Tools.HistoryRebuildDatabase
+        txtRebuildDatabase.Text = My.Resources.TM_Tools.HistoryRebuildDatabase
         txtFixControlNames.Text = My.Resources.TM_Tools.HistoryFixControlNames
-        txtWeitereAddns.Text = My.Resources.TM_Tools.HistoryWeitereAddIns
+        txtWeitereAddIns.Text = My.Resources.TM_Tools.HistoryWeitereAddIns
     End Sub
 End Class

@@ -52,7 +52,7 @@ Public Class ConnectTests
         Bedienen(Sub() AddIn(app).showForm(Knopf("btnAnleitung")), Schritt("frmAnleitung", Sub(f) Klick(f, "cmdOK")))
         Bedienen(Sub() AddIn(app).showForm(Knopf("btnHistorie")),
                  Schritt("frmHistory", Sub(f)
-                                           For Each n In {"txtTeamBraritorTools", "txtRebuildDatase", "txtFixControlNames", "txtWeitereAddns"}
+                                           For Each n In {"txtTeamBraritorTools", "txtRebuildDatabase", "txtFixControlNames", "txtWeitereAddIns"}
                                                texte.Add(Feld(Of TextBox)(f, n).Text)
                                            Next
                                            f.Close()
