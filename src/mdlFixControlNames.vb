@@ -225,9 +225,6 @@ Module mdlFixControlNames
         Dim rpt As Access.Report
         rpt = appAcc.Reports(ReportName)
 
-        If Optionen.fNoEventProc = True Then
-            ReDim aProcedures(0)
-        End If
         If Optionen.fNoEventProc = True Or _
             Optionen.fChangeProcStartLine = True Then
             If appAcc.Reports(ReportName).HasModule Then
